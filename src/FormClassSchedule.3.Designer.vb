@@ -1,0 +1,4 @@
+Partial Class FormClassSchedule
+    Inherits System.Windows.Forms.Form
+
+End Class
