@@ -419,7 +419,7 @@ Public Class EditClass
                         FormClassSchedule.removeAt(FormClassSchedule.TreeViewSubject.SelectedNode.FullPath)
                         ' Both the edited section and the existing section with the same number
                         ' are removed before the new section is added.
-                        FormClassSchedule.removeAt(FormClassSchedule.getNode(FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)).getSection(sectionA.section))(0).FullPath)
+                        FormClassSchedule.removeAt(FormClassSchedule.getNode({FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)).getSection(sectionA.section)})(0).FullPath)
                         FormClassSchedule.addSection(sectionA, Me)
                         FormClassSchedule.setStatue(String.Format("แทนที่วิชา {0} ตอนเรียนที่ {1} เรียบร้อย", FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)), sectionA.section))
                     Else
@@ -443,7 +443,7 @@ Public Class EditClass
 
             ' After refreshing, the edited section is reselected and scrolled into view when its
             ' node exists.
-            Dim nodeS() As Object = FormClassSchedule.getNode(sectionA)
+            Dim nodeS() As Object = FormClassSchedule.getNode({sectionA})
             If nodeS.Length > 0 Then
                 FormClassSchedule.TreeViewSubject.SelectedNode = nodeS(0)
                 FormClassSchedule.TreeViewSubject.SelectedNode.EnsureVisible()
@@ -619,7 +619,7 @@ Public Class EditClass
 
             FormClassSchedule.refreshTreeView()
             FormClassSchedule.colorOverlap()
-            Dim nodeS() As Object = FormClassSchedule.getNode(subjectA)
+            Dim nodeS() As Object = FormClassSchedule.getNode({subjectA})
             If nodeS.Length > 0 Then
                 FormClassSchedule.TreeViewSubject.SelectedNode = nodeS(0)
                 FormClassSchedule.TreeViewSubject.SelectedNode.EnsureVisible()

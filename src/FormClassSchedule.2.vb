@@ -168,6 +168,8 @@ nextloop:
     Public Sub refreshTreeView()
         Semester.Sort()
         nodeTreeView.Clear()
+        ' Mono keeps a removed node as SelectedNode after Clear; Windows reports Nothing.
+        TreeViewSubject.SelectedNode = Nothing
         TreeViewSubject.Nodes.Clear()
         SchedulerStorageSubject.Appointments.Clear()
 

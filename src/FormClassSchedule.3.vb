@@ -292,12 +292,15 @@ Partial Public Class FormClassSchedule
 
     Private Function getCollapsedNode(ByVal code As String) As CollapsedNode
         For Each node In collapse
-            ' Matching is case-sensitive and returns Nothing when no subject has that code.
+            ' Matching is case-sensitive.
             If String.Compare(node.subjectA.code, code.Trim, False) = 0 Then
                 Return node
             End If
         Next
-        Return Nothing
+        ' A subject that undo or redo brings back under a code no entry holds (its entry follows
+        ' the renamed subject) gets a new, expanded entry instead of Nothing.
+        collapse.Add(New CollapsedNode(Semester(indexOf(code.Trim))))
+        Return collapse(collapse.Count - 1)
     End Function
 
     Private Sub ToolStripMenuItemPrint_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItemPrint.Click

@@ -146,7 +146,7 @@ Partial Public Class FormClassSchedule
             If SchedulerControl.SelectedAppointments.Count > 0 Then
                 ' The tree follows the first selected appointment only. A lookup failure is shown
                 ' to the user instead of escaping the event.
-                TreeViewSubject.SelectedNode = getNode(sectionAtAppointment(SchedulerControl.SelectedAppointments(0)))(0)
+                TreeViewSubject.SelectedNode = getNode({sectionAtAppointment(SchedulerControl.SelectedAppointments(0))})(0)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -530,11 +530,12 @@ Partial Public Class FormClassSchedule
         ' Only one object is copied: the section or the subject, whichever alone is selected. When
         ' both or neither is set, the clipboard is unchanged.
         If (Not (sectionSelected Is Nothing) AndAlso (subjectSelected Is Nothing)) Then
-            ' Passing True asks the clipboard to keep the data after this application exits.
-            Clipboard.SetDataObject(sectionSelected, True)
+            ' Passing True asks the clipboard to keep the data after this application exits. The
+            ' DataObject wrapper names the type as the format, which Mono's clipboard needs.
+            Clipboard.SetDataObject(New DataObject(sectionSelected), True)
             setStatue(String.Format("คัดลอกวิชา {0} {1} ตอนเรียนที่ {2} ไปยังคลิปบอร์ดแล้ว", sectionSelected.code, sectionSelected.name, sectionSelected.section))
         ElseIf (sectionSelected Is Nothing) AndAlso (Not (subjectSelected Is Nothing)) Then
-            Clipboard.SetDataObject(subjectSelected, True)
+            Clipboard.SetDataObject(New DataObject(subjectSelected), True)
             setStatue(String.Format("คัดลอกวิชา {0} {1} ไปยังคลิปบอร์ดแล้ว", subjectSelected.code, subjectSelected.name))
         End If
         Cursor = Cursors.Default

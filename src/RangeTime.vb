@@ -115,6 +115,13 @@
         Return DateDiff(DateInterval.Minute, timeFrom, timeTo)
     End Function
 
+    ''' <summary>
+    ''' A range is valid when it lasts at least one minute, so the default 00:00-00:00 is not.
+    ''' </summary>
+    Public Function isValid() As Boolean
+        Return howLongMin() > 0
+    End Function
+
     Public Overrides Function ToString() As String
         Return String.Format("{0:t}-{1:t}", timeFrom, timeTo)
     End Function
