@@ -34,7 +34,7 @@ Namespace BuildingDataSetTableAdapters
 
         Private Shared ReadOnly Property FilePath As String
             Get
-                Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Building.txt")
+                Return IO.Path.Combine(IO.Path.GetDirectoryName(GetType(BuildingTableAdapter).Assembly.Location), "Building.txt")
             End Get
         End Property
 

@@ -126,7 +126,7 @@ Public Class DialogImportFromCode
                 Dim script As HtmlElement = WebBrowser1.Document.CreateElement("script")
                 ' Replaces window.alert with an empty function so the site cannot open a modal
                 ' alert from the hidden browser.
-                script.DomElement.text = "window.alert = function () { }"
+                script.InnerText = "window.alert = function () { }"
                 doc.GetElementsByTagName("head")(0).AppendChild(script)
                 ' The site's program list index is ComboBoxEdu's index plus one. The semester
                 ' index is passed unchanged.
@@ -310,7 +310,7 @@ Public Class DialogImportFromCode
                         If Not time.Contains("AR") Then
                             s.timeInput2.loadSetTime(time)
                             For i As Integer = 0 To 6
-                                If s.dayInput(i) Then
+                                If s.dayInput2(i) Then
                                     s.timePeriod2(i) = s.timePeriod(i).loadAddTime(time)
                                 End If
                             Next
@@ -338,7 +338,7 @@ Public Class DialogImportFromCode
                         If Not time.Contains("AR") Then
                             s.timeInput2.loadSetTime(time)
                             For i As Integer = 0 To 6
-                                If s.dayInput(i) Then
+                                If s.dayInput2(i) Then
                                     s.timePeriod2(i) = s.timePeriod(i).loadAddTime(time)
                                 End If
                             Next
@@ -358,8 +358,8 @@ Public Class DialogImportFromCode
                 ' The section built so far is added when the next row starts another section or
                 ' when there are no more rows. s is then rebuilt with the course-wide fields,
                 ' which are read from the page again.
-                If row.NextSibling IsNot Nothing Then
-                    If row.NextSibling.GetElementsByTagName("td").Count = 10 Then
+                If NextRow(row) IsNot Nothing Then
+                    If NextRow(row).GetElementsByTagName("td").Count = 10 Then
                         ' Adds only the sections picked in ImportSetting, unless all sections were
                         ' chosen.
                         If ImportSetting.allSection Or ImportSetting.section.Contains(s.section) Then
@@ -389,7 +389,7 @@ Public Class DialogImportFromCode
                     s.dayFinal = dayIn(textEnd)
                     s.timeFinal = timeIn(textEnd)
                 End If
-                row = row.NextSibling
+                row = NextRow(row)
             Loop
 
             currImport.BackColor = Color.FromArgb(153, 255, 153)

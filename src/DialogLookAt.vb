@@ -362,7 +362,7 @@ Public Class DialogLookAt
                 ' overwritten.
                 If Not subjectName.ContainsKey(subjectCode) Then subjectName.Add(subjectCode, subjectNameText)
             End If
-            tb3Tr = tb3Tr.NextSibling
+            tb3Tr = NextRow(tb3Tr)
         Loop
         currImport.BackColor = Color.FromArgb(153, 255, 153)
         lookFinished = True
@@ -442,7 +442,7 @@ Public Class DialogLookAt
                         subjectCodeArr(section) = {currStud, totalStud}
                     End If
                 End If
-                tb3Tr = tb3Tr.NextSibling
+                tb3Tr = NextRow(tb3Tr)
             Loop
             If Not String.IsNullOrWhiteSpace(sb.ToString) Then
                 Dim head As String = String.Format("วิชา {0} {1}{2}", codeNo, subjectName(codeNo), ControlChars.NewLine)

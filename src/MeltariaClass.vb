@@ -172,7 +172,7 @@ Public Class MeltariaClass
                         If Not __time.Contains("AR") Then
                             currentSection.timeInput2.loadSetTime(__time)
                             For i As Integer = 0 To 6
-                                If currentSection.dayInput(i) Then
+                                If currentSection.dayInput2(i) Then
                                     currentSection.timePeriod2(i) = currentSection.timePeriod(i).loadAddTime(__time)
                                 End If
                             Next
@@ -209,7 +209,7 @@ Public Class MeltariaClass
                         If Not __time.Contains("AR") Then
                             currentSection.timeInput2.loadSetTime(__time)
                             For i As Integer = 0 To 6
-                                If currentSection.dayInput(i) Then
+                                If currentSection.dayInput2(i) Then
                                     currentSection.timePeriod2(i) = currentSection.timePeriod(i).loadAddTime(__time)
                                 End If
                             Next
@@ -233,8 +233,8 @@ Public Class MeltariaClass
 
                 End If
 
-                If Not eleTr.NextSibling Is Nothing Then
-                    If eleTr.NextSibling.GetElementsByTagName("td").Count = 10 Then
+                If Not NextRow(eleTr) Is Nothing Then
+                    If NextRow(eleTr).GetElementsByTagName("td").Count = 10 Then
                         If ImportSetting.allSection Or ImportSetting.section.Contains(currentSection.section) Then
                             FormClassSchedule.importSection(currentSection)
                         End If
@@ -269,7 +269,7 @@ Public Class MeltariaClass
                     currentSection.dayFinal = dayIn(__final_final)
                     currentSection.timeFinal = timeIn(__final_final)
                 End If
-                eleTr = eleTr.NextSibling
+                eleTr = NextRow(eleTr)
             Loop
             MessageBox.Show(String.Format("นำเข้าวิชา {0} {1} เรียบร้อย", currentSection.code, currentSection.name))
         Catch ex As Exception

@@ -42,7 +42,7 @@ Public Class TableWeb
                 Dim doc As HtmlDocument = WebBrowser1.Document.Window.Frames("cs_search").Document
                 'Hide Windows Alert
                 Dim blah As HtmlElement = WebBrowser1.Document.CreateElement("script")
-                blah.DomElement.text = "window.alert = function () { }"
+                blah.InnerText = "window.alert = function () { }"
                 doc.GetElementsByTagName("head")(0).AppendChild(blah)
 
                 ' Setting a value from code does not raise the page's change handlers, so each
@@ -252,7 +252,7 @@ Public Class TableWeb
                         If Not Time.Contains("AR") Then
                             newSection.timeInput2.loadSetTime(Time)
                             For day = 0 To 6
-                                If newSection.dayInput(day) Then
+                                If newSection.dayInput2(day) Then
                                     newSection.timePeriod2(day) = newSection.timePeriod(day).loadAddTime(Time)
                                 End If
                             Next
@@ -283,7 +283,7 @@ Public Class TableWeb
                         If Not Time.Contains("AR") Then
                             newSection.timeInput2.loadSetTime(Time)
                             For day = 0 To 6
-                                If newSection.dayInput(day) Then
+                                If newSection.dayInput2(day) Then
                                     newSection.timePeriod2(day) = newSection.timePeriod(day).loadAddTime(Time)
                                 End If
                             Next
@@ -303,7 +303,7 @@ Public Class TableWeb
                 ' A section ends when the next row has 10 cells, which is the first row of a new
                 ' section. The section built so far is imported, and a fresh one is started with
                 ' the same course-level fields and exam dates.
-                If tr.NextSibling IsNot Nothing AndAlso tr.NextSibling.GetElementsByTagName("td").Count = 10 Then
+                If NextRow(tr) IsNot Nothing AndAlso NextRow(tr).GetElementsByTagName("td").Count = 10 Then
                     importSection(newSection)
                     newSection = New Section
                     newSection.code = Table2Element.GetElementsByTagName("font")(3).InnerText.Trim
@@ -316,7 +316,7 @@ Public Class TableWeb
                     newSection.timeFinal = timeIn(finalDay)
                 End If
 
-                tr = tr.NextSibling
+                tr = NextRow(tr)
                 ' After the last row the pending section is imported. The fresh Section made here
                 ' is only read by the message below, for its code and name.
                 If tr Is Nothing Then
@@ -412,3 +412,16 @@ Public Class TopMostMessageBox
         Return result
     End Function
 End Class
+''' <summary>
+''' The row after tr in its table, or Nothing after the last one: the import and seat loops walk
+''' Table3 with this, as Mono's HtmlElement.NextSibling never gives Nothing.
+''' </summary>
+Public Module HtmlRows
+    Public Function NextRow(tr As HtmlElement) As HtmlElement
+        Dim rows As HtmlElementCollection = tr.Parent.Children
+        For i As Integer = 0 To rows.Count - 2
+            If rows(i) = tr Then Return rows(i + 1)
+        Next
+        Return Nothing
+    End Function
+End Module

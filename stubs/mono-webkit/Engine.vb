@@ -20,7 +20,7 @@ Namespace Mono.WebKit
 
         Private Shared ReadOnly Jar As New CookieContainer
         Private host As WF.Control, view As WF.FlowLayoutPanel
-        Private gen As Integer, pos As Integer = -1
+        Private gen As Integer, pos As Integer = -1, loading As Boolean, enabled As Boolean = True
         Private ReadOnly hist As New List(Of String())   ' frame name, url, post, post type, and the same before
         Friend ReadOnly Top As New Win(Me, Nothing, "")
 
@@ -47,6 +47,7 @@ Namespace Mono.WebKit
                 pos = hist.Count - 1
             End If
             gen += 1
+            loading = True
             Dim g As Integer = gen
             RaiseEvent LoadStarted(Me, New LoadStartedEventArgs(u.AbsoluteUri, w.Name))
             ThreadPool.QueueUserWorkItem(
@@ -113,7 +114,10 @@ Namespace Mono.WebKit
             For Each k As Win In loaded.Kids : k.Up = w : w.Kids.Add(k) : Next
             Render()
             RaiseEvent LoadCommited(Me, New LoadCommitedEventArgs(w.Url))
-            If Frames(w, g) Then RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(w.Url))
+            If Frames(w, g) Then
+                loading = False
+                RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(w.Url))
+            End If
         End Sub
 
         Private Function Frames(w As Win, g As Integer) As Boolean
@@ -234,7 +238,15 @@ Namespace Mono.WebKit
             Go(url)
         End Sub
 
+        ''' <summary>Reloads the page. Mono's Control.OnEnabledChanged repaints through Refresh, which its WebBrowser
+        ''' makes a reload after marking the document not ready: a Refresh that comes with a change of Enabled (a
+        ''' modal window opening or closing) keeps the page and its readiness, as a page does on Windows.</summary>
         Public Sub Reload() Implements INavigation.Reload
+            If host.Enabled <> enabled Then
+                enabled = host.Enabled
+                GetType(WF.WebBrowserBase).GetField("documentReady", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(host, Not loading)
+                Return
+            End If
             Open(Top, Top.Url, Top.Post, Top.PostType, False)
         End Sub
 

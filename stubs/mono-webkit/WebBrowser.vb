@@ -28,8 +28,12 @@ Namespace Mono.WebKit
         Implements IRemotingTypeInfo
         Private ReadOnly engine As New Engine
 
+        ''' <summary>Mono calls a context-bound proxy's class directly, not through Invoke, when the proxy's
+        ''' context is the calling thread's. A finalizer thread has none, and neither had this proxy, so a
+        ''' WebBrowser's finalizer failed in Shutdown; a context of its own sends every call to Invoke.</summary>
         Public Sub New()
             MyBase.New(GetType(WebBrowser))
+            GetType(RealProxy).GetField("_targetContext", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Me, New Contexts.Context())
         End Sub
 
         Public Overrides Function Invoke(msg As IMessage) As IMessage

@@ -1,0 +1,241 @@
+Imports System.Drawing
+Imports ClassSchedule
+
+''' <summary>Jobs 18 to 24 and 26: the windows that work through the registration site and the other
+''' sites, reached through the stand-in server and browser engine as the program reaches them.</summary>
+<Collection("UI")>
+Public Class WebTests
+
+    ''' <summary>Pumps the UI thread until the condition holds, for at most 20 seconds.</summary>
+    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim watch = Diagnostics.Stopwatch.StartNew()
+        While Not condition() AndAlso watch.Elapsed.TotalSeconds < 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return condition()
+    End Function
+
+    ''' <summary>The stand-in server's data file, which it reads again on every request.</summary>
+    Private Shared ReadOnly DataFile As String = IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(WebTests).Assembly.Location), "../../../../../stubs/StandInServer/data.xml"))
+
+    Private Shared Function PageText(ByVal browser As WebBrowser) As String
+        Try
+            Return browser.Document.Body.InnerText
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
+    ''' <summary>The text of a message box (Mono's message box paints it, so no control holds it).</summary>
+    Private Shared Function MessageText(ByVal box As Form) As String
+        Return CStr(Get_(box, "msgbox_text"))
+    End Function
+
+    ''' <summary>The main window with one section of 2110101 selected, at 2569 term 1 of the first system.</summary>
+    Private Shared Function PlanWithComputerProgramming() As FormClassSchedule
+        Dim f = MainWindow()
+        f.SpinEditYear.Value = 2569
+        f.ComboBoxEdu.SelectedIndex = 0
+        f.ComboBoxSem.SelectedIndex = 0
+        f.addClassSection(NewSection("2110101", "COMPUTER PROGRAMMING", 1, 0, "09:30", "11:00"), f)
+        f.TreeViewSubject.SelectedNode = f.TreeViewSubject.Nodes(0)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub SearchRoomListsTheRoomsOfTheBuilding()
+        OnUI(Sub()
+                 Dim f = MainWindow()
+                 Dim text As String = ""
+                 WithDialogs(Sub() Call_(f, "SimpleButtonAddClass_Click", Nothing, EventArgs.Empty),
+                             Sub(d)
+                                 Get_(d, "ComboBoxEditBuildingShortName").SelectedIndex = 0
+                                 Get_(d, "CheckButtonSearch").Checked = True
+                                 Dim browser As WebBrowser = Get_(MyForm("SearchRoom"), "WebBrowser1")
+                                 WaitFor(Function() PageText(browser).Contains("305") AndAlso Not Get_(MyForm("SearchRoom"), "first"))
+                                 text = PageText(browser)
+                                 d.Close()
+                             End Sub)
+                 Assert.Contains("อาคารวิศวกรรม 1", text)
+                 Assert.Contains("101", text)
+                 Assert.Contains("ปฏิบัติการ", text)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TableWebImportsTheSectionsOfTheSelectedSubject()
+        OnUI(Sub()
+                 Dim f = PlanWithComputerProgramming()
+                 f.CheckButtonTable.Checked = True
+                 Dim table = MyForm("TableWeb")
+                 Dim browser As WebBrowser = Get_(table, "WebBrowser2")
+                 Assert.True(WaitFor(Function() Get_(table, "web1Finished") AndAlso table.Visible AndAlso PageText(browser).Contains("SOMSRI K")))
+                 Dim shown = WithDialogs(Sub() Call_(table, "SimpleButtonImport_Click", Nothing, EventArgs.Empty),
+                                         Sub(d) PlanTests.OkButton(d).PerformClick(),
+                                         Sub(box) box.Close())
+                 Assert.Contains("นำเข้าวิชา 2110101 COMPUTER PROGRAMMING เรียบร้อย", MessageText(shown(1)))
+                 f.CheckButtonTable.Checked = False
+                 Dim lecture = f.getSection("2110101", 1)
+                 Assert.True(lecture.day(0) AndAlso lecture.day(2))
+                 Assert.Equal("ENG3", lecture.building)
+                 ' Section 2 meets Tuesday 13:00-14:30 and, on its second row, Thursday 13:00-16:00.
+                 Dim withLab = f.getSection("2110101", 2)
+                 Assert.Equal("14:30", withLab.timePeriod(1).getTimeTo)
+                 Assert.True(withLab.day(3))
+                 Assert.Equal("16:00", withLab.timePeriod2(3).getTimeTo)
+                 Assert.NotNull(f.getSection("2110101", 3))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MeltariaClassImportsTheCourseBrowsedTo()
+        OnUI(Sub()
+                 Dim f = MainWindow()
+                 f.SpinEditYear.Value = 2569
+                 f.ToolStripMenuItemTable.Checked = True
+                 Call_(f, "ToolStripMenuItemTable_Click", Nothing, EventArgs.Empty)
+                 Dim browse = MyForm("MeltariaClass")
+                 Dim browser As WebBrowser = Get_(browse, "WebBrowser1")
+                 Assert.True(WaitFor(Function() Get_(browse, "submitButton") IsNot Nothing))
+                 Dim search = browser.Document.Window.Frames("cs_search").Document
+                 search.GetElementById("courseno").SetAttribute("value", "2103")
+                 CType(Get_(browse, "submitButton"), HtmlElement).InvokeMember("click")
+                 Dim link As HtmlElement = Nothing
+                 Assert.True(WaitFor(Function()
+                                         link = browser.Document.Window.Frames("cs_right").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = "2103106")
+                                         Return link IsNot Nothing
+                                     End Function))
+                 link.InvokeMember("click")
+                 Assert.True(WaitFor(Function() Get_(browse, "SimpleButtonImport").Visible))
+                 WithDialogs(Sub() Call_(browse, "SimpleButtonImport_Click", Nothing, EventArgs.Empty),
+                             Sub(d) PlanTests.OkButton(d).PerformClick(),
+                             Sub(box) box.Close())
+                 browse.Close()
+                 Assert.True(f.getSection("2103106", 1).day(4))
+                 Assert.True(f.getSection("2103106", 33).day(5))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImportFromCodeMarksKnownAndUnknownCodesAndImportsTheKnown()
+        OnUI(Sub()
+                 Dim f = MainWindow()
+                 f.SpinEditYear.Value = 2569
+                 Dim known, unknown As Color
+                 WithDialogs(Sub() Call_(f, "ToolStripMenuItemImportRegMeltaria_Click", Nothing, EventArgs.Empty),
+                             Sub(d)
+                                 WaitFor(Function() Get_(d, "web1Finished"))
+                                 Get_(d, "TextEditCode1").Text = "2301107"
+                                 Get_(d, "TextEditCode2").Text = "9999999"
+                                 known = Get_(d, "TextEditCode1").BackColor
+                                 unknown = Get_(d, "TextEditCode2").BackColor
+                                 Get_(d, "OK_Button").PerformClick()
+                                 Get_(d, "Cancel_Button").PerformClick()
+                             End Sub,
+                             Sub(settings) PlanTests.OkButton(settings).PerformClick())
+                 Assert.Equal(Color.FromArgb(255, 255, 153), known)
+                 Assert.Equal(Color.FromArgb(255, 92, 92), unknown)
+                 Assert.True(f.getSection("2301107", 1).day(1))
+                 Assert.True(f.getSection("2301107", 2).day(2))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LookAtReportsAChangeOfSeats()
+        Dim data = DataFile
+        Dim original = IO.File.ReadAllText(data)
+        Try
+            OnUI(Sub()
+                     Dim f = PlanWithComputerProgramming()
+                     f.CheckButtonLookAt.Checked = True
+                     Dim look = MyForm("DialogLookAt")
+                     Assert.Equal(Color.FromArgb(255, 255, 153), Get_(look, "TextEditCode1").BackColor)
+                     Get_(look, "OK_Button").PerformClick()
+                     Assert.Equal(Color.FromArgb(153, 255, 153), Get_(look, "TextEditCode1").BackColor)
+                     IO.File.WriteAllText(data, original.Replace("enrolled=""35"" seats=""40""", "enrolled=""30"" seats=""40"""))
+                     Dim report = WithDialogs(Sub() Call_(look, "Timer1_Tick", Nothing, EventArgs.Empty), Sub(box) box.Close())
+                     Get_(look, "OK_Button").PerformClick()
+                     look.Close()
+                     Assert.Contains("ตอนเรียนที่ 1 มีที่ว่างเพิ่มขึ้น 5 ที่", MessageText(report.Single()))
+                 End Sub)
+        Finally
+            IO.File.WriteAllText(data, original)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RegMeltariaRefusesAWrongPasswordAndFillsTheAddCourseForm()
+        OnUI(Sub()
+                 Dim f = PlanWithComputerProgramming()
+                 f.ToolStripMenuItemRegMeltaria.Checked = True
+                 Call_(f, "ToolStripMenuItemRegMeltaria_Click", Nothing, EventArgs.Empty)
+                 Dim login = MyForm("RegMeltariaLogin")
+                 Get_(login, "TextEditUsername").Text = "6530000021"
+                 Get_(login, "TextEditPassword").Text = "wrong"
+                 Dim refused = WithDialogs(Sub()
+                                               Call_(login, "OK_Click", Nothing, EventArgs.Empty)
+                                               WaitFor(Function() login.Visible)
+                                           End Sub, Sub(box) box.Close())
+                 Assert.Contains("ไม่สามารถเข้าสู่ระบบได้", MessageText(refused.Single()))
+                 Get_(login, "TextEditPassword").Text = "meltaria2569"
+                 Call_(login, "OK_Click", Nothing, EventArgs.Empty)
+                 Dim reg = MyForm("RegMeltaria")
+                 Dim browser As WebBrowser = Get_(reg, "WebBrowser1")
+                 Dim menu As HtmlElement = Nothing
+                 Assert.True(WaitFor(Function()
+                                         Try
+                                             menu = browser.Document.Window.Frames("left").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = "ลงทะเบียนเรียน")
+                                         Catch ex As Exception
+                                         End Try
+                                         Return menu IsNot Nothing
+                                     End Function))
+                 menu.InvokeMember("click")
+                 Assert.True(WaitFor(Function() Get_(reg, "SimpleButtonInsert").Visible))
+                 Call_(reg, "SimpleButtonInsert_Click", Nothing, EventArgs.Empty)
+                 Dim form = browser.Document.Window.Frames("right").Frames("courseinfo").Frames("course").Frames("course").Frames("courseinfo").Document
+                 Dim field = Function(name As String) form.GetElementsByTagName("input").Cast(Of HtmlElement)().First(Function(x) x.Name = name).GetAttribute("value")
+                 Assert.Equal("2110101", field("code0"))
+                 Assert.Equal("1", field("from0"))
+                 Assert.Equal("", field("code1"))
+                 reg.Close()
+                 Assert.True(WaitFor(Function() Not reg.Visible))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapMeltariaShowsItsPage()
+        OnUI(Sub()
+                 Dim f = MainWindow()
+                 f.ToolStripMenuItemMap.Checked = True
+                 Call_(f, "ToolStripMenuItemMap_Click", Nothing, EventArgs.Empty)
+                 Dim map = MyForm("MapMeltaria")
+                 Dim browser As WebBrowser = Get_(map, "WebBrowser1")
+                 Assert.True(WaitFor(Function() PageText(browser).Contains("อาคารวิศวกรรม 3")))
+                 map.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateFormOffersTheNewerVersion()
+        ' The program compares with its own entry assembly's version, which is the test runner's here.
+        Dim newer = New Version(Reflection.Assembly.GetEntryAssembly().GetName().Version.Major + 1, 0, 0).ToString()
+        Dim original = IO.File.ReadAllText(DataFile)
+        Try
+            IO.File.WriteAllText(DataFile, original.Replace("number=""1.1.0""", "number=""" & newer & """"))
+            OnUI(Sub()
+                     Dim f = MainWindow()
+                     Dim offered As String = ""
+                     WithDialogs(Sub() Call_(f, "ToolStripMenuItemUpdate_Click", Nothing, EventArgs.Empty),
+                                 Sub(d)
+                                     WaitFor(Function() Get_(d, "ButtonDownload").Enabled)
+                                     offered = Get_(d, "LabelNewVersion").Text
+                                     Get_(d, "ButtonCancle").PerformClick()
+                                 End Sub)
+                     Assert.Contains(newer, offered)
+                 End Sub)
+        Finally
+            IO.File.WriteAllText(DataFile, original)
+        End Try
+    End Sub
+End Class
