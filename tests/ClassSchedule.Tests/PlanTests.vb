@@ -141,6 +141,23 @@ Public Class PlanTests
     End Sub
 
     <Fact>
+    Public Sub UndoBringsBackASubjectRenamedInEditClass()
+        OnUI(Sub()
+                 Dim f = MainWindow()
+                 f.addClassSection(NewSection("2110101", "แคลคูลัส", 1, 0, "09:00", "10:30"), f)
+                 f.TreeViewSubject.SelectedNode = f.TreeViewSubject.Nodes(0)
+                 WithDialogs(Sub() Call_(f, "ContextMenuTreeEdit_Click", Nothing, EventArgs.Empty),
+                             Sub(d)
+                                 Get_(d, "MaskedTextBoxCode").Text = "2110199"
+                                 OkButton(d).PerformClick()
+                             End Sub)
+                 Assert.StartsWith("2110199", f.TreeViewSubject.Nodes(0).Text)
+                 Call_(f, "ToolStripMenuItemUndo_Click", Nothing, EventArgs.Empty)
+                 Assert.StartsWith("2110101", f.TreeViewSubject.Nodes(0).Text)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CopyAndPasteASubjectThroughTheClipboard()
         OnUI(Sub()
                  Dim f = MainWindow()
