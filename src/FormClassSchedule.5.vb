@@ -422,6 +422,13 @@ Partial Public Class FormClassSchedule
         ' Disposing frees only the Process object; the viewer keeps running.
         Using process As System.Diagnostics.Process = New System.Diagnostics.Process()
             process.StartInfo.FileName = SaveFileDialogExportPDF.FileName
+            ' Mono 6.8 never reaches its xdg-open fallback when it shell-executes a document, so
+            ' there the opener is started by name.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                process.StartInfo.Arguments = """" & process.StartInfo.FileName & """"
+                process.StartInfo.FileName = "xdg-open"
+                process.StartInfo.UseShellExecute = False
+            End If
             process.Start()
         End Using
         setStatue("ส่งออกเรียบร้อย")
