@@ -26,6 +26,7 @@ Namespace Mono.WebKit
 
         Public Function Load(handle As IntPtr, width As Integer, height As Integer) As Boolean
             host = WF.Control.FromHandle(handle)
+            enabled = host.Enabled
             view = New WF.FlowLayoutPanel With {.Dock = WF.DockStyle.Fill, .AutoScroll = True, .FlowDirection = WF.FlowDirection.TopDown, .WrapContents = False, .BackColor = Drawing.Color.White}
             host.Controls.Add(view)
             Return True
@@ -69,6 +70,10 @@ Namespace Mono.WebKit
                 req.CookieContainer = Jar
                 req.AllowAutoRedirect = True
                 req.Timeout = 30000
+                ' Every request goes to the one proxy, which .NET allows two connections by default: frames,
+                ' several browsers and the program's own checks need more, and none is kept open afterwards.
+                req.ServicePoint.ConnectionLimit = 16
+                req.KeepAlive = False
                 If post IsNot Nothing Then
                     req.Method = "POST"
                     req.ContentType = type

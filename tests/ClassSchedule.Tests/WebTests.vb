@@ -103,7 +103,10 @@ Public Class WebTests
                  CType(Get_(browse, "submitButton"), HtmlElement).InvokeMember("click")
                  Dim link As HtmlElement = Nothing
                  Assert.True(WaitFor(Function()
-                                         link = browser.Document.Window.Frames("cs_right").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = "2103106")
+                                         Try
+                                             link = browser.Document.Window.Frames("cs_right").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = "2103106")
+                                         Catch ex As Exception
+                                         End Try
                                          Return link IsNot Nothing
                                      End Function))
                  link.InvokeMember("click")
