@@ -145,12 +145,17 @@ Public Module Harness
     End Function
 End Module
 
-''' <summary>Closes the program's windows on the UI thread once all tests have run.</summary>
+''' <summary>
+''' Disposes the program's windows on the UI thread once all tests have run, hidden default
+''' instances too, so that none is left for Mono's finalizer to dispose at exit.
+''' </summary>
 Public Class UIFixture
     Implements IDisposable
     Public Sub Dispose() Implements IDisposable.Dispose
         OnUI(Sub()
-                 For Each f In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+                 Dim forms = GetType(FormClassSchedule).Assembly.GetType("ClassSchedule.My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
+                 Dim instances = forms.GetType().GetFields(Flags).Select(Function(x) TryCast(x.GetValue(forms), Form))
+                 For Each f In Application.OpenForms.Cast(Of Form)().Reverse().Concat(instances).Where(Function(x) x IsNot Nothing).Distinct().ToList()
                      f.Dispose()
                  Next
              End Sub)
