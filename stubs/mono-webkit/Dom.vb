@@ -199,6 +199,7 @@ Namespace Mono.WebKit
 
         ''' <summary>Sets an attribute; "value" and "selectedIndex" set a field's current value.</summary>
         Public Sub SetAttribute(name As String, value As String) Implements IElement.SetAttribute
+            Dc.Win?.Browser.Changed()
             Select Case name.ToLowerInvariant()
                 Case "selectedindex"
                     Dim i As Integer = 0

@@ -20,7 +20,7 @@ Namespace Mono.WebKit
 
         Private Shared ReadOnly Jar As New CookieContainer
         Private host As WF.Control, view As WF.FlowLayoutPanel
-        Private gen As Integer, pos As Integer = -1, loading As Boolean, enabled As Boolean = True
+        Private gen As Integer, pos As Integer = -1, loading As Boolean, enabled As Boolean = True, rerender As Boolean
         Private ReadOnly hist As New List(Of String())   ' frame name, url, post, post type, and the same before
         Friend ReadOnly Top As New Win(Me, Nothing, "")
 
@@ -172,6 +172,16 @@ Namespace Mono.WebKit
             For Each c As WF.Control In view.Controls.Cast(Of WF.Control).ToArray() : c.Dispose() : Next
             Show(Top)
             view.ResumeLayout()
+        End Sub
+
+        ''' <summary>Shows the page again, once the program's current work is done, after it set a field.</summary>
+        Friend Sub Changed()
+            If rerender OrElse host Is Nothing OrElse Not host.IsHandleCreated Then Return
+            rerender = True
+            host.BeginInvoke(New Action(Sub()
+                                            rerender = False
+                                            Render()
+                                        End Sub))
         End Sub
 
         Private Sub Show(w As Win)

@@ -207,6 +207,47 @@ Public Class WebTests
     End Sub
 
     <Fact>
+    Public Sub RegMeltariaFillsTheChangeSectionForm()
+        OnUI(Sub()
+                 ' The student is enrolled in 2110101 section 1 and 2301107 section 2.
+                 Dim f = MainWindow()
+                 f.SpinEditYear.Value = 2569
+                 f.ComboBoxEdu.SelectedIndex = 0
+                 f.ComboBoxSem.SelectedIndex = 0
+                 f.addClassSection(NewSection("2110101", "COMPUTER PROGRAMMING", 2, 1, "13:00", "14:30"), f)
+                 f.addClassSection(NewSection("2103106", "ENGINEERING DRAWING", 1, 4, "08:00", "11:00"), f)
+                 f.ToolStripMenuItemRegMeltaria.Checked = True
+                 Call_(f, "ToolStripMenuItemRegMeltaria_Click", Nothing, EventArgs.Empty)
+                 Dim login = MyForm("RegMeltariaLogin")
+                 Get_(login, "TextEditUsername").Text = "6530000021"
+                 Get_(login, "TextEditPassword").Text = "meltaria2569"
+                 Call_(login, "OK_Click", Nothing, EventArgs.Empty)
+                 Dim reg = MyForm("RegMeltaria")
+                 Dim browser As WebBrowser = Get_(reg, "WebBrowser1")
+                 Dim menu As HtmlElement = Nothing
+                 Assert.True(WaitFor(Function()
+                                         Try
+                                             menu = browser.Document.Window.Frames("left").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = "เพิ่ม/ลด/เปลี่ยนตอนเรียน")
+                                         Catch ex As Exception
+                                         End Try
+                                         Return menu IsNot Nothing
+                                     End Function))
+                 menu.InvokeMember("click")
+                 Assert.True(WaitFor(Function() Get_(reg, "SimpleButtonInsert2").Visible))
+                 Call_(reg, "SimpleButtonInsert2_Click", Nothing, EventArgs.Empty)
+                 Dim form = browser.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document
+                 Dim field = Function(name As String) form.All.Cast(Of HtmlElement)().First(Function(x) x.Name = name).GetAttribute("value")
+                 Assert.Equal("2", field("changeSectionFrom0"))
+                 Assert.Equal("", field("changeSectionFrom1"))
+                 Assert.Equal("2103106", field("new0"))
+                 Assert.Equal("1", field("nchangeSectionFrom0"))
+                 Assert.Equal("", field("new1"))
+                 reg.Close()
+                 Assert.True(WaitFor(Function() Not reg.Visible))
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MapMeltariaShowsItsPage()
         OnUI(Sub()
                  Dim f = MainWindow()
