@@ -29,11 +29,25 @@ Public Module Harness
         Dim failure As Exception = Nothing
         Using done As New ManualResetEventSlim
             work.Add(Sub()
+                         ' A window left waiting for an answer after a minute fails the test instead
+                         ' of hanging the run.
+                         Dim stuck As String = Nothing
+                         Dim watchdog As New Windows.Forms.Timer With {.Interval = 60000}
+                         AddHandler watchdog.Tick, Sub()
+                                                       For Each modal In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal).ToList()
+                                                           stuck = If(stuck, "a window was left open: " & modal.GetType().Name & " " & modal.Text)
+                                                           modal.Close()
+                                                       Next
+                                                   End Sub
+                         watchdog.Start()
                          Try
                              action()
                          Catch ex As Exception
                              failure = If(TypeOf ex Is TargetInvocationException, ex.InnerException, ex)
+                         Finally
+                             watchdog.Dispose()
                          End Try
+                         If stuck IsNot Nothing Then failure = New Exception(stuck, failure)
                          done.Set()
                      End Sub)
             done.Wait()
