@@ -65,6 +65,12 @@ Public Module Harness
     Public Function MainWindow() As FormClassSchedule
         Dim f = CType(MyForm("FormClassSchedule"), FormClassSchedule)
         If Not f.Visible Then f.Show()
+        ' File dialogs open on an empty folder: Mono's dialog can deadlock on closing while it
+        ' still makes thumbnails of the images in the folder it lists.
+        Dim empty = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        For Each dialog In f.GetType().GetFields(Flags).Select(Function(x) TryCast(x.GetValue(f), FileDialog)).Where(Function(x) x IsNot Nothing)
+            dialog.InitialDirectory = empty
+        Next
         f.askToSave = False
         Call_(f, "ToolStripMenuItemNew_Click", Nothing, EventArgs.Empty)
         Application.DoEvents()
