@@ -167,6 +167,21 @@ Public Class WebTests
         End Try
     End Sub
 
+    ''' <summary>Waits for the logged-in site's menu, follows its link with that text and returns the browser.</summary>
+    Private Shared Function OpenRegMenu(ByVal reg As Form, ByVal linkText As String) As WebBrowser
+        Dim browser As WebBrowser = Get_(reg, "WebBrowser1")
+        Dim menu As HtmlElement = Nothing
+        Assert.True(WaitFor(Function()
+                                Try
+                                    menu = browser.Document.Window.Frames("left").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = linkText)
+                                Catch ex As Exception
+                                End Try
+                                Return menu IsNot Nothing
+                            End Function))
+        menu.InvokeMember("click")
+        Return browser
+    End Function
+
     <Fact>
     Public Sub RegMeltariaRefusesAWrongPasswordAndFillsTheAddCourseForm()
         OnUI(Sub()
@@ -184,16 +199,7 @@ Public Class WebTests
                  Get_(login, "TextEditPassword").Text = "meltaria2569"
                  Call_(login, "OK_Click", Nothing, EventArgs.Empty)
                  Dim reg = MyForm("RegMeltaria")
-                 Dim browser As WebBrowser = Get_(reg, "WebBrowser1")
-                 Dim menu As HtmlElement = Nothing
-                 Assert.True(WaitFor(Function()
-                                         Try
-                                             menu = browser.Document.Window.Frames("left").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = "ลงทะเบียนเรียน")
-                                         Catch ex As Exception
-                                         End Try
-                                         Return menu IsNot Nothing
-                                     End Function))
-                 menu.InvokeMember("click")
+                 Dim browser As WebBrowser = OpenRegMenu(reg, "ลงทะเบียนเรียน")
                  Assert.True(WaitFor(Function() Get_(reg, "SimpleButtonInsert").Visible))
                  Call_(reg, "SimpleButtonInsert_Click", Nothing, EventArgs.Empty)
                  Dim form = browser.Document.Window.Frames("right").Frames("courseinfo").Frames("course").Frames("course").Frames("courseinfo").Document
@@ -223,16 +229,7 @@ Public Class WebTests
                  Get_(login, "TextEditPassword").Text = "meltaria2569"
                  Call_(login, "OK_Click", Nothing, EventArgs.Empty)
                  Dim reg = MyForm("RegMeltaria")
-                 Dim browser As WebBrowser = Get_(reg, "WebBrowser1")
-                 Dim menu As HtmlElement = Nothing
-                 Assert.True(WaitFor(Function()
-                                         Try
-                                             menu = browser.Document.Window.Frames("left").Document.GetElementsByTagName("a").Cast(Of HtmlElement)().FirstOrDefault(Function(a) a.InnerText = "เพิ่ม/ลด/เปลี่ยนตอนเรียน")
-                                         Catch ex As Exception
-                                         End Try
-                                         Return menu IsNot Nothing
-                                     End Function))
-                 menu.InvokeMember("click")
+                 Dim browser As WebBrowser = OpenRegMenu(reg, "เพิ่ม/ลด/เปลี่ยนตอนเรียน")
                  Assert.True(WaitFor(Function() Get_(reg, "SimpleButtonInsert2").Visible))
                  Call_(reg, "SimpleButtonInsert2_Click", Nothing, EventArgs.Empty)
                  Dim form = browser.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document
