@@ -161,6 +161,11 @@
     Public Function loadAddTime(ByVal timeWithS As String) As RangeTime
         Dim v As String = timeWithS
         Dim r() As String = v.Split(New Char() {"-"c})
+        ' A day with no time yet takes this one as its first period, as AddClass does.
+        If Not isValid() Then
+            loadSetTime(timeWithS)
+            Return New RangeTime
+        End If
 
 
         If CDate(r(0).Trim) < Me.timeFrom Then

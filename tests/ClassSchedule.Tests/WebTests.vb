@@ -82,8 +82,8 @@ Public Class WebTests
                  ' Section 2 meets Tuesday 13:00-14:30 and, on its second row, Thursday 13:00-16:00.
                  Dim withLab = f.getSection("2110101", 2)
                  Assert.Equal("14:30", withLab.timePeriod(1).getTimeTo)
-                 Assert.True(withLab.day(3))
-                 Assert.Equal("16:00", withLab.timePeriod2(3).getTimeTo)
+                 Assert.Equal("13:00-16:00", withLab.timePeriod(3).getTimeFrom & "-" & withLab.timePeriod(3).getTimeTo)
+                 Assert.Contains(f.SchedulerStorageSubject.Appointments, Function(a) a.Subject.EndsWith("ตอนเรียนที่ 2") AndAlso a.RecurrenceInfo.WeekDays = DevExpress.XtraScheduler.WeekDays.Thursday)
                  Assert.NotNull(f.getSection("2110101", 3))
              End Sub)
     End Sub
