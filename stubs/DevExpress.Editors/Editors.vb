@@ -46,6 +46,12 @@ Namespace DevExpress.XtraEditors
             RaiseEvent EditValueChanged(Me, e)
         End Sub
 
+        ' Mono's TextBox shows its built-in menu before any ContextMenuStrip, so a menu given drops it.
+        Protected Overrides Sub OnContextMenuStripChanged(e As EventArgs)
+            If ContextMenuStrip IsNot Nothing Then ContextMenu = Nothing
+            MyBase.OnContextMenuStripChanged(e)
+        End Sub
+
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Return (EnterMoveNextControl AndAlso keyData = Keys.Enter) OrElse MyBase.IsInputKey(keyData)
         End Function
@@ -226,6 +232,34 @@ Namespace DevExpress.XtraEditors
                 Text = CStr(value)
             End Set
         End Property
+
+        ' Mono's ComboBox drops the selection without SelectedIndexChanged when a key is typed, and raises
+        ' nothing when -1 is set again: both raise it here, so the forms see every change of the item.
+        Private raisedIndex As Integer = -1, selecting As Boolean
+
+        Public Overrides Property SelectedIndex As Integer
+            Get
+                Return MyBase.SelectedIndex
+            End Get
+            Set(value As Integer)
+                selecting = True
+                Try
+                    If value = -1 AndAlso MyBase.SelectedIndex = -1 Then OnSelectedIndexChanged(EventArgs.Empty) Else MyBase.SelectedIndex = value
+                Finally
+                    selecting = False
+                End Try
+            End Set
+        End Property
+
+        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            raisedIndex = SelectedIndex
+            MyBase.OnSelectedIndexChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            MyBase.OnTextChanged(e)
+            If Not selecting AndAlso SelectedIndex <> raisedIndex Then OnSelectedIndexChanged(EventArgs.Empty)
+        End Sub
 
         ' Mono's ComboBox drops the selection without SelectedIndexChanged when Enter reaches its text.
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)

@@ -72,6 +72,7 @@ Public Module Harness
             dialog.InitialDirectory = empty
         Next
         f.askToSave = False
+        f.XtraTabControl.SelectedTabPage = f.XtraTabPageTree
         Call_(f, "ToolStripMenuItemNew_Click", Nothing, EventArgs.Empty)
         Application.DoEvents()
         Return f
@@ -134,6 +135,11 @@ Public Module Harness
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
         Return seen
     End Function
+
+    ''' <summary>Hands the control a window message as its window would: typed characters, a right-click.</summary>
+    Public Sub Send(ByVal c As Control, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
+        GetType(Control).GetMethod("WndProc", Flags).Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(wParam), New IntPtr(lParam))})
+    End Sub
 
     ''' <summary>Every control of a window, nested ones included.</summary>
     Public Function AllControls(ByVal c As Control) As IEnumerable(Of Control)

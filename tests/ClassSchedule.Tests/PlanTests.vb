@@ -128,6 +128,19 @@ Public Class PlanTests
     End Sub
 
     <Fact>
+    Public Sub ARightClickInTheTextViewOpensTheFormsMenu()
+        OnUI(Sub()
+                 Dim f = MainWindow()
+                 f.XtraTabControl.SelectedTabPage = f.XtraTabPageText
+                 Send(f.MemoEditSubject, &H204, 2, 10 + (10 << 16))
+                 Send(f.MemoEditSubject, &H205, 0, 10 + (10 << 16))
+                 Assert.True(f.ContextMenuStripText.Visible)
+                 Dim shown = WithDialogs(Sub() f.ContextMenuTextAdd.PerformClick(), Sub(d) d.Close())
+                 Assert.IsType(Of AddClass)(shown.Single())
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UndoAndRedoRestoreThePlan()
         OnUI(Sub()
                  Dim f = MainWindow()

@@ -21,8 +21,9 @@ Public Class WindowTests
                                  searchWithCode = Get_(d, "CheckButtonSearch").Enabled
                                  buildings.SelectedIndex = buildings.Items.Cast(Of Building)().ToList().FindIndex(Function(b) b.Code = "")
                                  searchWithoutCode = Get_(d, "CheckButtonSearch").Enabled
-                                 buildings.SelectedIndex = -1
-                                 buildings.Text = "NEWB"
+                                 ' A new short name typed (WM_CHAR) over the chosen building makes a new one.
+                                 buildings.SelectAll()
+                                 For Each c In "NEWB" : Send(buildings, &H102, AscW(c), 0) : Next
                                  Get_(d, "TextEditBuildingFullName").Text = "อาคารใหม่"
                                  CType(Get_(d, "SimpleButtonAddBuilding"), Button).PerformClick()
                                  added = BuildingFile()
