@@ -38,6 +38,17 @@ Namespace Mono.WebKit
             End If
         End Sub
 
+        ''' <summary>The browser is shown. Mono's WebBrowserBase gives Load its handle before the browser has a parent,
+        ''' so the window waits aside, and a form shown puts in place only its visible children (Control.WmShowWindow):
+        ''' a browser hidden then is put in its parent here, as Mono does there.</summary>
+        Public Sub Activate()
+            Dim x As Type = GetType(WF.Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic
+            If host.Parent IsNot Nothing AndAlso Not host.Parent.Handle.Equals(x.GetMethod("GetParent", flags).Invoke(Nothing, {host.Handle, False})) Then
+                x.GetMethod("SetParent", flags).Invoke(Nothing, {host.Handle, host.Parent.Handle})
+            End If
+        End Sub
+
         ''' <summary>Starts loading url (GET, or POST with a body) into window w; events follow on the UI thread.</summary>
         Friend Sub Open(w As Win, url As String, Optional post As String = Nothing, Optional type As String = Nothing, Optional record As Boolean = True)
             Dim u As Uri = Nothing

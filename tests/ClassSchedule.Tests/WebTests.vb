@@ -266,14 +266,19 @@ Public Class WebTests
             IO.File.WriteAllText(DataFile, original.Replace("number=""1.1.0""", "number=""" & newer & """"))
             OnUI(Sub()
                      Dim f = MainWindow()
-                     Dim offered As String = ""
+                     Dim offered As String = "", shown As Boolean
                      WithDialogs(Sub() Call_(f, "ToolStripMenuItemUpdate_Click", Nothing, EventArgs.Empty),
                                  Sub(d)
                                      WaitFor(Function() Get_(d, "ButtonDownload").Enabled)
                                      offered = Get_(d, "LabelNewVersion").Text
-                                     Get_(d, "ButtonCancle").PerformClick()
+                                     Get_(d, "ButtonDownload").PerformClick()
+                                     ' The download page shows in WebBrowser2, hidden when it was asked for: on the screen, inside the window.
+                                     shown = WaitFor(Function() AllControls(Get_(d, "WebBrowser2")).Any(Function(c) c.Visible AndAlso c.Text.Contains("Class Schedule v" & newer) AndAlso
+                                                         d.RectangleToScreen(d.ClientRectangle).Contains(c.PointToScreen(Point.Empty))))
+                                     d.Close()
                                  End Sub)
                      Assert.Contains(newer, offered)
+                     Assert.True(shown)
                  End Sub)
         Finally
             IO.File.WriteAllText(DataFile, original)
