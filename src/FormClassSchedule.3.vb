@@ -142,6 +142,9 @@ Partial Public Class FormClassSchedule
     End Sub
 
     Private Sub FormClassSchedule_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' Mono finalizes every object at exit: a message box, still owned by the window it was shown
+        ' over, then lays that window out again, which needs the font all the windows share.
+        GC.SuppressFinalize(Font)
         End
     End Sub
 
