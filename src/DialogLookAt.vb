@@ -371,8 +371,10 @@ Public Class DialogLookAt
     Private lookAtFinished As Boolean = True
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' Disabled for the whole pass, so the message pumping below cannot start a second tick on
-        ' top of this one.
+        ' top of this one. Timer2 is paused too, as in OK_Button_Click, so no reload replaces the
+        ' course page being waited for.
         Timer1.Enabled = False
+        Timer2.Enabled = False
         Dim sb As New StringBuilder
         For Each imX As TextEdit In allTextEditCode
             If imX.BackColor = Color.FromArgb(153, 255, 153) Then
@@ -382,6 +384,8 @@ Public Class DialogLookAt
                 Do Until webFinished OrElse Not isLooking
                     Application.DoEvents()
                 Loop
+                ' Stopped while the page loads, the pass ends without reading it.
+                If Not isLooking Then Exit For
                 lookAtFinished = False
                 Dim tmp As String = lookAtThis(imX.Text)
                 Do Until lookAtFinished OrElse Not isLooking
@@ -397,7 +401,10 @@ Public Class DialogLookAt
         If Not String.IsNullOrWhiteSpace(sb.ToString) AndAlso isLooking Then
             TopMostMessageBox.Show(sb.ToString, "แจ้งผลการติดตาม", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
-        Timer1.Enabled = True
+        ' A stop pressed during the pass leaves monitoring off, and a close after it leaves Timer2
+        ' off as FormClosing set it.
+        Timer1.Enabled = isLooking
+        Timer2.Enabled = web1Finished
     End Sub
 
     Private Function lookAtThis(codeNo As String) As String
@@ -426,13 +433,13 @@ Public Class DialogLookAt
                         ' Free seats are total minus enrolled. For example, 35/40 before and 33/42
                         ' now is 5 free against 9, so the report says 4 more. The stored pair is
                         ' then replaced, so each report is relative to the previous check.
-                        If currStud < oldCurr OrElse totalStud > oldTotal Then
+                        If totalStud - currStud > oldTotal - oldCurr Then
                             sb.Append("  ตอนเรียนที่ ")
                             sb.Append(section)
                             sb.Append(" มีที่ว่างเพิ่มขึ้น ")
                             sb.Append(totalStud - currStud - (oldTotal - oldCurr))
                             sb.AppendLine(" ที่")
-                        ElseIf currStud > oldCurr OrElse totalStud < oldTotal Then
+                        ElseIf totalStud - currStud < oldTotal - oldCurr Then
                             sb.Append("  ตอนเรียนที่ ")
                             sb.Append(section)
                             sb.Append(" มีที่ว่างลดลง ")
@@ -453,6 +460,8 @@ Public Class DialogLookAt
             lookAtFinished = True
             Return String.Empty
         End If
+        ' A page without the course table ends the wait in Timer1_Tick too.
+        lookAtFinished = True
         Return Nothing
     End Function
 

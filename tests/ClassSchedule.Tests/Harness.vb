@@ -136,6 +136,27 @@ Public Module Harness
         Return seen
     End Function
 
+    ''' <summary>
+    ''' Runs the action; if it still runs after the given seconds, rescue is called once to end the
+    ''' wait it is stuck in. Returns whether rescue was needed.
+    ''' </summary>
+    Public Function Rescued(ByVal seconds As Integer, ByVal action As Action, ByVal rescue As Action) As Boolean
+        Dim needed As Boolean
+        Dim timer As New Windows.Forms.Timer With {.Interval = seconds * 1000}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   needed = True
+                                   rescue()
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return needed
+    End Function
+
     ''' <summary>Hands the control a window message as its window would: typed characters, a right-click.</summary>
     Public Sub Send(ByVal c As Control, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
         GetType(Control).GetMethod("WndProc", Flags).Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(wParam), New IntPtr(lParam))})

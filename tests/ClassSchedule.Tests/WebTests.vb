@@ -151,16 +151,31 @@ Public Class WebTests
         Try
             OnUI(Sub()
                      Dim f = PlanWithComputerProgramming()
+                     f.addClassSection(NewSection("2301107", "CALCULUS I", 2, 0, "13:00", "14:30"), f)
                      f.CheckButtonLookAt.Checked = True
                      Dim look = MyForm("DialogLookAt")
+                     Dim watch As Button = Get_(look, "OK_Button")
                      Assert.Equal(Color.FromArgb(255, 255, 153), Get_(look, "TextEditCode1").BackColor)
-                     Get_(look, "OK_Button").PerformClick()
+                     watch.PerformClick()
                      Assert.Equal(Color.FromArgb(153, 255, 153), Get_(look, "TextEditCode1").BackColor)
                      IO.File.WriteAllText(data, original.Replace("enrolled=""35"" seats=""40""", "enrolled=""30"" seats=""40"""))
+                     ' Timer2 is due while the pass waits for the first course's page.
+                     look.BeginInvoke(Sub() If CType(Get_(look, "Timer2"), Timer).Enabled Then Call_(look, "Timer2_Tick", Nothing, EventArgs.Empty))
                      Dim report = WithDialogs(Sub() Call_(look, "Timer1_Tick", Nothing, EventArgs.Empty), Sub(box) box.Close())
-                     Get_(look, "OK_Button").PerformClick()
+                     ' A course page without its table ends that course's wait.
+                     IO.File.WriteAllText(data, original.Replace("<course code=""2110101""", "<course code=""2110109"""))
+                     Dim stuck = Rescued(20, Sub() Call_(look, "Timer1_Tick", Nothing, EventArgs.Empty), Sub() watch.PerformClick())
+                     ' Stop pressed during a pass ends the monitoring.
+                     IO.File.WriteAllText(data, original)
+                     look.BeginInvoke(Sub() watch.PerformClick())
+                     Call_(look, "Timer1_Tick", Nothing, EventArgs.Empty)
+                     Dim monitoring = CType(Get_(look, "Timer1"), Timer).Enabled
+                     If watch.Text = "หยุด" Then watch.PerformClick()
                      look.Close()
                      Assert.Contains("ตอนเรียนที่ 1 มีที่ว่างเพิ่มขึ้น 5 ที่", MessageText(report.Single()))
+                     Assert.DoesNotContain("ตอนเรียนที่ 2", MessageText(report.Single()))
+                     Assert.False(stuck)
+                     Assert.False(monitoring)
                  End Sub)
         Finally
             IO.File.WriteAllText(data, original)
