@@ -87,7 +87,8 @@ Public Class DialogImportFromCode
 
     Private Sub DialogImportFromCode_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Shrinks the form and hides the detail panel so the next showing starts at the minimum
-        ' size.
+        ' size. isMaxed is cleared first, so SizeChanged keeps the width the panel had.
+        isMaxed = False
         Me.Size = Me.MinimumSize
         WebBrowser2.Visible = False
     End Sub
@@ -177,8 +178,8 @@ Public Class DialogImportFromCode
                     Dim stxt As String = ele.GetElementsByTagName("tr")(1).InnerText
                     ' Reads the four characters just before the first "/" of the second row (for
                     ' example, "2567/1" gives 2567) and compares them with the selected year. A
-                    ' course listed for another year is marked red.
-                    Dim year As Decimal = CType(stxt.Substring(stxt.IndexOf("/"c) - 4, 4), Decimal)
+                    ' course listed for another year, or with no year before a "/", is marked red.
+                    Dim year As Decimal = If(stxt.IndexOf("/"c) >= 4, CType(stxt.Substring(stxt.IndexOf("/"c) - 4, 4), Decimal), 0)
                     If year = SpinEditYear.Value Then
                         WebBrowser2.Visible = True
                         isMaxed = True
@@ -395,6 +396,9 @@ Public Class DialogImportFromCode
             currImport.BackColor = Color.FromArgb(153, 255, 153)
             importFinished = True
         Catch ex As Exception
+            ' A page that cannot be read ends this course's import with its box left yellow, so
+            ' the loop in OK_Button_Click moves on to the next box.
+            importFinished = True
             WebBrowser2.Refresh()
         End Try
     End Sub

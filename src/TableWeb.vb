@@ -105,8 +105,9 @@ Public Class TableWeb
                     Dim year2 As String = Table2Element.GetElementsByTagName("tr")(1).InnerText
                     ' The 4 characters before the first '/' in Table2's second row give the year,
                     ' e.g. "2567/1" gives "2567". The page is shown only when this matches the
-                    ' requested year. Non-numeric text throws and triggers a refresh.
-                    If String.Equals((CDec(year2.Substring(year2.IndexOf("/"c) - 4, 4))).ToString, year) Then
+                    ' requested year; a row with no year before a '/' does not match. Non-numeric
+                    ' text throws and triggers a refresh.
+                    If year2.IndexOf("/"c) >= 4 AndAlso String.Equals((CDec(year2.Substring(year2.IndexOf("/"c) - 4, 4))).ToString, year) Then
                         Visible = True
                     Else
                         Visible = False

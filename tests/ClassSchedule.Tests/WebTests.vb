@@ -117,31 +117,50 @@ Public Class WebTests
                  browse.Close()
                  Assert.True(f.getSection("2103106", 1).day(4))
                  Assert.True(f.getSection("2103106", 33).day(5))
+                 ' Its second row meets on Sunday only.
+                 Assert.Equal("13:00", f.getSection("2103106", 33).timePeriod(6).getTimeFrom)
              End Sub)
     End Sub
 
     <Fact>
     Public Sub ImportFromCodeMarksKnownAndUnknownCodesAndImportsTheKnown()
-        OnUI(Sub()
-                 Dim f = MainWindow()
-                 f.SpinEditYear.Value = 2569
-                 Dim known, unknown As Color
-                 WithDialogs(Sub() Call_(f, "ToolStripMenuItemImportRegMeltaria_Click", Nothing, EventArgs.Empty),
-                             Sub(d)
-                                 WaitFor(Function() Get_(d, "web1Finished"))
-                                 Get_(d, "TextEditCode1").Text = "2301107"
-                                 Get_(d, "TextEditCode2").Text = "9999999"
-                                 known = Get_(d, "TextEditCode1").BackColor
-                                 unknown = Get_(d, "TextEditCode2").BackColor
-                                 Get_(d, "OK_Button").PerformClick()
-                                 Get_(d, "Cancel_Button").PerformClick()
-                             End Sub,
-                             Sub(settings) PlanTests.OkButton(settings).PerformClick())
-                 Assert.Equal(Color.FromArgb(255, 255, 153), known)
-                 Assert.Equal(Color.FromArgb(255, 92, 92), unknown)
-                 Assert.True(f.getSection("2301107", 1).day(1))
-                 Assert.True(f.getSection("2301107", 2).day(2))
-             End Sub)
+        Dim original = IO.File.ReadAllText(DataFile)
+        Try
+            ' A credit that the import cannot read as a number.
+            IO.File.WriteAllText(DataFile, original.Replace("""ENGINEERING DRAWING"" credit=""3""", """ENGINEERING DRAWING"" credit=""3(3-0-6)"""))
+            OnUI(Sub()
+                     Dim f = MainWindow()
+                     f.SpinEditYear.Value = 2569
+                     Dim known, unknown, unread As Color, stuck As Boolean
+                     WithDialogs(Sub() Call_(f, "ToolStripMenuItemImportRegMeltaria_Click", Nothing, EventArgs.Empty),
+                                 Sub(d)
+                                     WaitFor(Function() Get_(d, "web1Finished"))
+                                     Get_(d, "TextEditCode1").Text = "2301107"
+                                     Get_(d, "TextEditCode2").Text = "9999999"
+                                     known = Get_(d, "TextEditCode1").BackColor
+                                     unknown = Get_(d, "TextEditCode2").BackColor
+                                     Get_(d, "OK_Button").PerformClick()
+                                     Get_(d, "TextEditCode3").Text = "2103106"
+                                     stuck = Rescued(20, Sub() WithDialogs(Sub() Get_(d, "OK_Button").PerformClick(), Sub(settings) PlanTests.OkButton(settings).PerformClick()),
+                                                     Sub() Set_(d, "importFinished", True))
+                                     unread = Get_(d, "TextEditCode3").BackColor
+                                     Get_(d, "Cancel_Button").PerformClick()
+                                 End Sub,
+                                 Sub(settings) PlanTests.OkButton(settings).PerformClick())
+                     Assert.Equal(Color.FromArgb(255, 255, 153), known)
+                     Assert.Equal(Color.FromArgb(255, 92, 92), unknown)
+                     Assert.True(f.getSection("2301107", 1).day(1))
+                     Assert.True(f.getSection("2301107", 2).day(2))
+                     ' Section 2's second row meets on Friday only.
+                     Dim friday = f.getSection("2301107", 2).timePeriod(4)
+                     Assert.Equal("13:00-15:00", friday.getTimeFrom & "-" & friday.getTimeTo)
+                     ' The course whose page could not be read stays yellow, and the import ends.
+                     Assert.False(stuck)
+                     Assert.Equal(Color.FromArgb(255, 255, 153), unread)
+                 End Sub)
+        Finally
+            IO.File.WriteAllText(DataFile, original)
+        End Try
     End Sub
 
     <Fact>
