@@ -5,13 +5,14 @@ Public Class RegMeltaria
 
     ''' <summary>
     ''' Closing runs twice. The first close, after a successful login, is cancelled and the browser
-    ''' goes to the logout page. That page's DocumentCompleted sets isClose and closes again, and
-    ''' only this second pass takes the Else branch.
+    ''' goes to the logout page. That page's DocumentCompleted closes again, or the user does when
+    ''' the page cannot load, and only this second pass takes the Else branch.
     ''' </summary>
     Private Sub Web_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If Not isClose AndAlso Not logInFail Then
             WebBrowser1.Navigate("https://www.reg.meltaria.ac.th/cu/reg/welcome/logout/LogOutFrame.jsp")
             e.Cancel = True
+            isClose = True
         Else
             If Not logInFail Then
                 ' After a failed login the login form has already been shown again, so it is
@@ -264,10 +265,10 @@ Public Class RegMeltaria
                         allTD = thisRow.GetElementsByTagName("td")
                         If allTD.Count > 0 Then
                             inputName = allTD(4).GetElementsByTagName("input")(0).name.trim()
-                            ' Only the last character of the input name is kept as the row suffix.
+                            ' The digits that end the input name are kept as the row suffix.
                             ' A non-numeric section makes Integer.Parse throw, and the whole
                             ' action falls to the catch.
-                            oldCourse.Add(New Object() {allTD(1).InnerText.Trim(), Integer.Parse(allTD(3).InnerText.Trim()), inputName.Substring(inputName.Length - 1)})
+                            oldCourse.Add(New Object() {allTD(1).InnerText.Trim(), Integer.Parse(allTD(3).InnerText.Trim()), inputName.Substring(inputName.TrimEnd("0123456789".ToCharArray).Length)})
                         End If
                     Next
                 End If

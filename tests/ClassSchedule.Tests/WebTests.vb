@@ -248,34 +248,43 @@ Public Class WebTests
 
     <Fact>
     Public Sub RegMeltariaFillsTheChangeSectionForm()
-        OnUI(Sub()
-                 ' The student is enrolled in 2110101 section 1 and 2301107 section 2.
-                 Dim f = MainWindow()
-                 f.SpinEditYear.Value = 2569
-                 f.ComboBoxEdu.SelectedIndex = 0
-                 f.ComboBoxSem.SelectedIndex = 0
-                 f.addClassSection(NewSection("2110101", "COMPUTER PROGRAMMING", 2, 1, "13:00", "14:30"), f)
-                 f.addClassSection(NewSection("2103106", "ENGINEERING DRAWING", 1, 4, "08:00", "11:00"), f)
-                 f.ToolStripMenuItemRegMeltaria.Checked = True
-                 Call_(f, "ToolStripMenuItemRegMeltaria_Click", Nothing, EventArgs.Empty)
-                 Dim login = MyForm("RegMeltariaLogin")
-                 Get_(login, "TextEditUsername").Text = "6530000021"
-                 Get_(login, "TextEditPassword").Text = "meltaria2569"
-                 Call_(login, "OK_Click", Nothing, EventArgs.Empty)
-                 Dim reg = MyForm("RegMeltaria")
-                 Dim browser As WebBrowser = OpenRegMenu(reg, "เพิ่ม/ลด/เปลี่ยนตอนเรียน")
-                 Assert.True(WaitFor(Function() Get_(reg, "SimpleButtonInsert2").Visible))
-                 Call_(reg, "SimpleButtonInsert2_Click", Nothing, EventArgs.Empty)
-                 Dim form = browser.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document
-                 Dim field = Function(name As String) form.All.Cast(Of HtmlElement)().First(Function(x) x.Name = name).GetAttribute("value")
-                 Assert.Equal("2", field("changeSectionFrom0"))
-                 Assert.Equal("", field("changeSectionFrom1"))
-                 Assert.Equal("2103106", field("new0"))
-                 Assert.Equal("1", field("nchangeSectionFrom0"))
-                 Assert.Equal("", field("new1"))
-                 reg.Close()
-                 Assert.True(WaitFor(Function() Not reg.Visible))
-             End Sub)
+        Dim original = IO.File.ReadAllText(DataFile)
+        ' The student is enrolled in 2110101 section 1, nine other courses and, in row 10, 2301107 section 2.
+        Dim others = String.Concat(Enumerable.Range(1, 9).Select(Function(i) "<enrolled code=""299000" & i & """ section=""1"" />"))
+        IO.File.WriteAllText(DataFile, original.Replace("<enrolled code=""2301107""", others & "<enrolled code=""2301107"""))
+        Try
+            OnUI(Sub()
+                     Dim f = MainWindow()
+                     f.SpinEditYear.Value = 2569
+                     f.ComboBoxEdu.SelectedIndex = 0
+                     f.ComboBoxSem.SelectedIndex = 0
+                     f.addClassSection(NewSection("2110101", "COMPUTER PROGRAMMING", 2, 1, "13:00", "14:30"), f)
+                     f.addClassSection(NewSection("2103106", "ENGINEERING DRAWING", 1, 4, "08:00", "11:00"), f)
+                     f.addClassSection(NewSection("2301107", "CALCULUS I", 1, 1, "08:00", "09:30"), f)
+                     f.ToolStripMenuItemRegMeltaria.Checked = True
+                     Call_(f, "ToolStripMenuItemRegMeltaria_Click", Nothing, EventArgs.Empty)
+                     Dim login = MyForm("RegMeltariaLogin")
+                     Get_(login, "TextEditUsername").Text = "6530000021"
+                     Get_(login, "TextEditPassword").Text = "meltaria2569"
+                     Call_(login, "OK_Click", Nothing, EventArgs.Empty)
+                     Dim reg = MyForm("RegMeltaria")
+                     Dim browser As WebBrowser = OpenRegMenu(reg, "เพิ่ม/ลด/เปลี่ยนตอนเรียน")
+                     Assert.True(WaitFor(Function() Get_(reg, "SimpleButtonInsert2").Visible))
+                     Call_(reg, "SimpleButtonInsert2_Click", Nothing, EventArgs.Empty)
+                     Dim form = browser.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document
+                     Dim field = Function(name As String) form.All.Cast(Of HtmlElement)().First(Function(x) x.Name = name).GetAttribute("value")
+                     Assert.Equal("2", field("changeSectionFrom0"))
+                     Assert.Equal("", field("changeSectionFrom1"))
+                     Assert.Equal("1", field("changeSectionFrom10"))
+                     Assert.Equal("2103106", field("new0"))
+                     Assert.Equal("1", field("nchangeSectionFrom0"))
+                     Assert.Equal("", field("new1"))
+                     reg.Close()
+                     Assert.True(WaitFor(Function() Not reg.Visible))
+                 End Sub)
+        Finally
+            IO.File.WriteAllText(DataFile, original)
+        End Try
     End Sub
 
     <Fact>
