@@ -49,9 +49,10 @@ Public Class UpdateForm
                 End If
             End If
         Catch ex As Exception
-            ' A missing element or unparsable version ends up here, and the reload runs the check
-            ' again.
-            WebBrowser1.Refresh()
+            ' A missing element or unparsable version ends the check, which is shown as failed.
+            MarqueeProgressBarControl1.Dispose()
+            ButtonDownload.Text = "ไม่สามารถตรวจสอบได้"
+            ButtonCancle.Text = "ปิด"
         End Try
     End Sub
 

@@ -306,6 +306,16 @@ Public Class WebTests
         Dim newer = New Version(Reflection.Assembly.GetEntryAssembly().GetName().Version.Major + 1, 0, 0).ToString()
         Dim original = IO.File.ReadAllText(DataFile)
         Try
+            ' A version that cannot be read ends the check.
+            IO.File.WriteAllText(DataFile, original.Replace("number=""3.0.0""", "number=""3.1 beta"""))
+            Dim unread As String = ""
+            OnUI(Sub() WithDialogs(Sub() Call_(MainWindow(), "ToolStripMenuItemUpdate_Click", Nothing, EventArgs.Empty),
+                                   Sub(d)
+                                       WaitFor(Function() Get_(d, "ButtonCancle").Text = "ปิด")
+                                       unread = Get_(d, "ButtonDownload").Text
+                                       d.Close()
+                                   End Sub))
+            Assert.Equal("ไม่สามารถตรวจสอบได้", unread)
             IO.File.WriteAllText(DataFile, original.Replace("number=""1.1.0""", "number=""" & newer & """"))
             OnUI(Sub()
                      Dim f = MainWindow()
