@@ -308,9 +308,15 @@ nextloop:
     Private Sub ToolStripMenuItemSave_Click(ByVal sender As System.Object,
                                             ByVal e As System.EventArgs) Handles ToolStripMenuItemSave.Click
 
-        ' Without a path from an earlier open or save, this falls through to Save As.
+        ' Without a path from an earlier open or save, this falls through to Save As. A failed
+        ' write is shown and leaves the plan marked unsaved.
+        Dim errInfo As String = ""
         If Not String.IsNullOrEmpty(savePath) Then
-            SaveTextToFile(cryp.EncryptData(toStringSave), savePath)
+            If Not SaveTextToFile(cryp.EncryptData(toStringSave), savePath, errInfo) Then
+                MessageBox.Show(Me, errInfo, "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                setStatue(errInfo)
+                Return
+            End If
             setStatue("บันทึกเรียบร้อย")
             askToSave = False
         Else
@@ -322,7 +328,12 @@ nextloop:
         If SaveFileDialog.ShowDialog(Me) <> DialogResult.OK Then Return
 
         savePath = SaveFileDialog.FileName
-        SaveTextToFile(cryp.EncryptData(toStringSave), savePath)
+        Dim errInfo As String = ""
+        If Not SaveTextToFile(cryp.EncryptData(toStringSave), savePath, errInfo) Then
+            MessageBox.Show(Me, errInfo, "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            setStatue(errInfo)
+            Return
+        End If
         Me.Text = String.Format("Class Schedule ({0})", savePath)
         setStatue("บันทึกเรียบร้อย")
         askToSave = False
@@ -332,11 +343,11 @@ nextloop:
                                            ByVal FullPath As String,
                                            Optional ByRef ErrInfo As String = "") As Boolean
         Dim bAns As Boolean
-        Dim objReader As System.IO.StreamWriter = Nothing
         Try
-            objReader = New System.IO.StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            ' Using closes the file on a failed write too.
+            Using objReader As New System.IO.StreamWriter(FullPath)
+                objReader.Write(strData)
+            End Using
             Return True
         Catch Ex As Exception
             ErrInfo = Ex.Message
@@ -370,6 +381,7 @@ nextloop:
                                          MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
             If result = MsgBoxResult.Yes Then
                 ToolStripMenuItemSave_Click(sender, e)
+                If askToSave Then Return
             ElseIf result = MsgBoxResult.Cancel Then
                 setStatue("")
                 Return
@@ -454,6 +466,7 @@ nextloop:
                                          MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
             If result = MsgBoxResult.Yes Then
                 ToolStripMenuItemSave_Click(sender, e)
+                If askToSave Then Return
             ElseIf result = MsgBoxResult.Cancel Then
                 setStatue("")
                 Return

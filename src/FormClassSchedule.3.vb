@@ -65,6 +65,7 @@ Partial Public Class FormClassSchedule
             Select Case MessageBox.Show(Me, "คุณต้องการบันทึกหรือไม่", "ยืนยัน", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Case Windows.Forms.DialogResult.Yes
                     ToolStripMenuItemSave_Click(sender, e)
+                    If askToSave Then Return
                 Case Windows.Forms.DialogResult.Cancel
                     setStatue("")
                     Return
@@ -149,13 +150,18 @@ Partial Public Class FormClassSchedule
     End Sub
 
     ''' <summary>
-    ''' Yes saves first, No closes without saving, Cancel keeps the form open.
+    ''' Yes saves first, No closes without saving, Cancel or a failed save keeps the form open.
     ''' </summary>
     Private Sub FormClassSchedule_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If askToSave Then
             Select Case MessageBox.Show(Me, "คุณต้องการบันทึกหรือไม่", "ยืนยัน", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Case Windows.Forms.DialogResult.Yes
                     ToolStripMenuItemSave_Click(sender, e)
+                    ' A plan that was not saved keeps the form open.
+                    If askToSave Then
+                        e.Cancel = True
+                        Return
+                    End If
                 Case Windows.Forms.DialogResult.Cancel
                     e.Cancel = True
                     Return

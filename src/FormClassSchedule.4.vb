@@ -71,10 +71,16 @@ Partial Public Class FormClassSchedule
     Private Sub ToolStripMenuItemExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemExportText.Click
         If SaveFileDialogExportText.ShowDialog(Me) = DialogResult.OK Then
             ' Tab 0 exports the tree as text. Any other tab exports the text of the other view.
+            Dim errInfo As String = ""
             If XtraTabControl.SelectedTabPageIndex = 0 Then
-                SaveTextToFile(toStringPrintTree(), SaveFileDialogExportText.FileName, "")
+                SaveTextToFile(toStringPrintTree(), SaveFileDialogExportText.FileName, errInfo)
             Else
-                SaveTextToFile(toStringPrintText(), SaveFileDialogExportText.FileName, "")
+                SaveTextToFile(toStringPrintText(), SaveFileDialogExportText.FileName, errInfo)
+            End If
+            If errInfo <> "" Then
+                MessageBox.Show(Me, errInfo, "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                setStatue(errInfo)
+                Return
             End If
             setStatue("ส่งออกเรียบร้อย")
         End If

@@ -35,6 +35,15 @@ Public Class FileTests
                  Assert.Equal(0, f.Semester.Count)
                  WithDialogs(Sub() Call_(f, "ToolStripMenuItemOpen_Click", Nothing, EventArgs.Empty), Choose(f.OpenFileDialog, path))
                  Assert.Equal(before, Call_(f, "toStringSave"))
+                 ' Saving over a file another program holds fails, and the plan stays unsaved.
+                 f.SpinEditYear.Value = 2570
+                 Dim failed As List(Of Form)
+                 Using locked As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                     failed = WithDialogs(Sub() Call_(f, "ToolStripMenuItemSave_Click", Nothing, EventArgs.Empty), Sub(box) box.Close())
+                 End Using
+                 Assert.Single(failed)
+                 Assert.True(f.askToSave)
+                 Assert.NotEqual("บันทึกเรียบร้อย", f.LabelStatus.Text)
              End Sub)
     End Sub
 
