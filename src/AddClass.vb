@@ -118,7 +118,7 @@ Public Class AddClass
         If MessageBox.Show(Me, String.Format("ยืนยันการลบตึก {0} {1} หรือไม่", selectedBuilding.ShortName, selectedBuilding.FullName), "ยืนยัน", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.OK Then
             ' The names are captured before removal so the status message still shows them after
             ' the selection moves.
-            Dim str As String = ComboBoxEditBuildingShortName.SelectedText
+            Dim str As String = selectedBuilding.ShortName
             Dim strn As String = TextEditBuildingFullName.Text
             With ComboBoxEditBuildingShortName.Properties.Items
                 .BeginUpdate()

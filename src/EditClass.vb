@@ -98,7 +98,7 @@ Public Class EditClass
     Private Sub SimpleButtonRemoveBuilding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButtonRemoveBuilding.Click
         Dim building As Building = ComboBoxEditBuildingShortName.SelectedItem
         If MessageBox.Show(Me, String.Format("ยืนยันการลบตึก {0} {1} หรือไม่", building.ShortName, building.FullName), "ยืนยัน", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) = DialogResult.OK Then
-            Dim ShortName As String = ComboBoxEditBuildingShortName.SelectedText
+            Dim ShortName As String = building.ShortName
             Dim FullName As String = TextEditBuildingFullName.Text
 
             With ComboBoxEditBuildingShortName.Properties.Items
@@ -412,7 +412,7 @@ Public Class EditClass
             If FormClassSchedule.hasSubject(sectionA.code) Then
                 ' A section number clash only counts when it is not the section currently being
                 ' edited, which is the one at the selected tree node.
-                If FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)).hasSection(sectionA.section) AndAlso Not sectionA.section = FormClassSchedule.sectionAtTreeNode(FormClassSchedule.TreeViewSubject.SelectedNode.FullPath).section Then
+                If FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)).hasSection(sectionA.section) AndAlso FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)).getSection(sectionA.section) IsNot FormClassSchedule.sectionAtTreeNode(FormClassSchedule.TreeViewSubject.SelectedNode.FullPath) Then
                     If MessageBox.Show(Me, String.Format("วิชา {0} มีตอนเรียนที่ {1} อยู่แล้ว{2}ต้องการแทนที่หรือไม่", FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)), sectionA.section, vbNewLine), "ผิดพลาด", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                         ' pushStackUndo runs before any removal in every branch.
                         FormClassSchedule.pushStackUndo()
@@ -468,7 +468,7 @@ Public Class EditClass
             Try
                 ' The subject is edited in place when the new code belongs to no subject, or when
                 ' it equals the edited subject's own code.
-                If (Not FormClassSchedule.hasSubject(MaskedTextBoxCode.Text.Trim)) OrElse (String.Compare(subjectA.code, MaskedTextBoxCode.Text, False) = 0) Then
+                If (Not FormClassSchedule.hasSubject(MaskedTextBoxCode.Text.Trim)) OrElse (String.Compare(subjectA.code, MaskedTextBoxCode.Text.Trim, False) = 0) Then
                     FormClassSchedule.pushStackUndo()
                     With subjectA
                         .code = MaskedTextBoxCode.Text.Trim

@@ -81,6 +81,18 @@ Public Class PlanTests
                  Dim edited = f.getSubject("2110101")
                  Assert.False(edited.hasSection(1))
                  Assert.True(edited.hasSection(5))
+                 ' Moved to a subject that has a section 5 too, it asks first; No changes nothing.
+                 f.addClassSection(NewSection("2110102", "ฟิสิกส์", 5, 2, "13:00", "14:00"), f)
+                 f.TreeViewSubject.SelectedNode = f.TreeViewSubject.Nodes(0).Nodes(0)
+                 WithDialogs(Sub() Call_(f, "ContextMenuTreeEdit_Click", Nothing, EventArgs.Empty),
+                             Sub(d)
+                                 Get_(d, "MaskedTextBoxCode").Text = "2110102"
+                                 OkButton(d).PerformClick()
+                                 d.Close()
+                             End Sub,
+                             Sub(box) box.Close())
+                 Assert.True(f.getSubject("2110101").hasSection(5))
+                 Assert.Equal("ฟิสิกส์", f.getSection("2110102", 5).name)
              End Sub)
     End Sub
 
