@@ -51,7 +51,7 @@ Public Class UpdateForm
         Catch ex As Exception
             ' A missing element or unparsable version ends the check, which is shown as failed.
             MarqueeProgressBarControl1.Dispose()
-            ButtonDownload.Text = "ไม่สามารถตรวจสอบได้"
+            ButtonDownload.Text = "ตรวจสอบไม่ได้"
             ButtonCancle.Text = "ปิด"
         End Try
     End Sub

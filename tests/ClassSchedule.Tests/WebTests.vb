@@ -315,7 +315,7 @@ Public Class WebTests
                                        unread = Get_(d, "ButtonDownload").Text
                                        d.Close()
                                    End Sub))
-            Assert.Equal("ไม่สามารถตรวจสอบได้", unread)
+            Assert.Equal("ตรวจสอบไม่ได้", unread)
             IO.File.WriteAllText(DataFile, original.Replace("number=""1.1.0""", "number=""" & newer & """"))
             OnUI(Sub()
                      Dim f = MainWindow()
