@@ -1,4 +1,0 @@
-Partial Class FormClassSchedule
-    Inherits System.Windows.Forms.Form
-
-End Class
