@@ -91,7 +91,7 @@ Public Class AddClass
         Dim newBuilding As Building
         If String.Compare(ComboBoxEditBuildingShortName.Text, String.Empty) = 0 Then
             MessageBox.Show(Me, "กรุณาใส่ชื่อย่อตึกเรียน", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            setStatue("กรุณาใส่ชื่อย่อตึกเรียน")
+            setStatus("กรุณาใส่ชื่อย่อตึกเรียน")
             Exit Sub
         End If
         With ComboBoxEditBuildingShortName.Properties.Items
@@ -110,7 +110,7 @@ Public Class AddClass
             ' enables "-".
             ComboBoxEditBuildingShortName.SelectedItem = newBuilding
         End With
-        setStatue(String.Format("เพิ่มตึก {0} {1} เรียบร้อยแล้ว", newBuilding.ShortName, newBuilding.FullName))
+        setStatus(String.Format("เพิ่มตึก {0} {1} เรียบร้อยแล้ว", newBuilding.ShortName, newBuilding.FullName))
     End Sub
 
     Private Sub SimpleButtonRemoveBuilding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButtonRemoveBuilding.Click
@@ -118,8 +118,8 @@ Public Class AddClass
         If MessageBox.Show(Me, String.Format("ยืนยันการลบตึก {0} {1} หรือไม่", selectedBuilding.ShortName, selectedBuilding.FullName), "ยืนยัน", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.OK Then
             ' The names are captured before removal so the status message still shows them after
             ' the selection moves.
-            Dim str As String = selectedBuilding.ShortName
-            Dim strn As String = TextEditBuildingFullName.Text
+            Dim shortName As String = selectedBuilding.ShortName
+            Dim fullName As String = TextEditBuildingFullName.Text
             With ComboBoxEditBuildingShortName.Properties.Items
                 .BeginUpdate()
                 Try
@@ -134,7 +134,7 @@ Public Class AddClass
                 ' Moving to the first item reruns SelectedIndexChanged for that building.
                 ComboBoxEditBuildingShortName.SelectedIndex = 0
             End With
-            setStatue(String.Format("ลบตึก {0} {1} เรียบร้อยแล้ว", str, strn))
+            setStatus(String.Format("ลบตึก {0} {1} เรียบร้อยแล้ว", shortName, fullName))
         End If
     End Sub
 
@@ -206,22 +206,21 @@ Public Class AddClass
         ' Only an empty code is rejected. A partly typed seven-digit code passes.
         If String.IsNullOrEmpty(MaskedTextBoxCode.Text) Then
             MessageBox.Show(Me, "กรุณาใส่รหัสวิชา", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            setStatue("กรุณาใส่รหัสวิชา")
+            setStatus("กรุณาใส่รหัสวิชา")
             Exit Sub
         End If
         If Not RadioButtonChoose.Checked AndAlso Not RadioButtonRequire.Checked Then
             MessageBox.Show(Me, "กรุณาเลือกแผนการเรียน", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            setStatue("กรุณาเลือกแผนการเรียน")
+            setStatus("กรุณาเลือกแผนการเรียน")
             Exit Sub
         End If
         ' clearInput leaves the section blank, and this rejects the resulting zero.
         If SpinEditSection.Value = 0 Then
             MessageBox.Show(Me, "กรุณาใส่ตอนเรียนให้ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            setStatue("กรุณาใส่ตอนเรียนให้ถูกต้อง")
+            setStatus("กรุณาใส่ตอนเรียนให้ถูกต้อง")
             Exit Sub
         End If
         Dim newSection As New Section
-        Dim CurrentSection As Section
         With newSection
             .building = ComboBoxEditBuildingShortName.Text.Trim
             .floor = TextEditFloor.Text.Trim
@@ -233,60 +232,59 @@ Public Class AddClass
             .section = Convert.ToInt32(SpinEditSection.Value)
             .require = RadioButtonRequire.Checked
         End With
-        CurrentSection = newSection
         Try
             ' An exam date is stored only when one is entered. Otherwise the field is left unset,
             ' and the edit overloads read that as no date.
             If Not String.IsNullOrEmpty(DateEditMid.Text) Then
-                CurrentSection.dayMidterm = DateEditMid.DateTime.Date
-                CurrentSection.timeMidterm.setTime(Format(TimeEditMidFrom.Time, "HH:mm"), Format(TimeEditMidTo.Time, "HH:mm"))
+                newSection.dayMidterm = DateEditMid.DateTime.Date
+                newSection.timeMidterm.setTime(Format(TimeEditMidFrom.Time, "HH:mm"), Format(TimeEditMidTo.Time, "HH:mm"))
             End If
             If Not String.IsNullOrEmpty(DateEditFinal.Text) Then
-                CurrentSection.dayFinal = DateEditFinal.DateTime.Date
-                CurrentSection.timeFinal.setTime(Format(TimeEditFinalFrom.Time, "HH:mm"), Format(TimeEditFinalTo.Time, "HH:mm"))
+                newSection.dayFinal = DateEditFinal.DateTime.Date
+                newSection.timeFinal.setTime(Format(TimeEditFinalFrom.Time, "HH:mm"), Format(TimeEditFinalTo.Time, "HH:mm"))
             End If
             ' Index i follows the item order of both day lists, with the first item at 0. A day
             ' checked in both rows keeps the first-row time in timePeriod, and the second-row time
             ' goes through addTime into timePeriod2.
             For i As Integer = 0 To 6
                 If CheckedListBoxDay.GetItemChecked(i) Then
-                    CurrentSection.day(i) = True
-                    CurrentSection.dayInput(i) = True
+                    newSection.day(i) = True
+                    newSection.dayInput(i) = True
                     'เพิ่มและกำหนดเวลา
-                    CurrentSection.timePeriod(i).setTime(Format(TimeEditFrom.Time, "HH:mm"), Format(TimeEditTo.Time, "HH:mm"))
+                    newSection.timePeriod(i).setTime(Format(TimeEditFrom.Time, "HH:mm"), Format(TimeEditTo.Time, "HH:mm"))
                 ElseIf CheckedListBoxDay2.GetItemChecked(i) Then
-                    CurrentSection.day(i) = True
-                    CurrentSection.dayInput2(i) = True
+                    newSection.day(i) = True
+                    newSection.dayInput2(i) = True
                     'เพิ่มและกำหนดเวลา
-                    CurrentSection.timePeriod(i).setTime(Format(TimeEditFrom2.Time, "HH:mm"), Format(TimeEditTo2.Time, "HH:mm"))
+                    newSection.timePeriod(i).setTime(Format(TimeEditFrom2.Time, "HH:mm"), Format(TimeEditTo2.Time, "HH:mm"))
                 End If
 
                 If CheckedListBoxDay2.GetItemChecked(i) Then
-                    CurrentSection.day(i) = True
-                    CurrentSection.dayInput2(i) = True
-                    CurrentSection.timePeriod2(i) = CurrentSection.timePeriod(i).addTime(Format(TimeEditFrom2.Time, "HH:mm"), Format(TimeEditTo2.Time, "HH:mm"))
+                    newSection.day(i) = True
+                    newSection.dayInput2(i) = True
+                    newSection.timePeriod2(i) = newSection.timePeriod(i).addTime(Format(TimeEditFrom2.Time, "HH:mm"), Format(TimeEditTo2.Time, "HH:mm"))
                 End If
             Next
             ' Row times are recorded only when that row has a checked day. Otherwise they are
             ' reset, so reopening shows 00:00.
             If Not isNotChecked(CheckedListBoxDay) Then
-                CurrentSection.timeInput.setTime(Format(TimeEditFrom.Time, "HH:mm"), Format(TimeEditTo.Time, "HH:mm"))
+                newSection.timeInput.setTime(Format(TimeEditFrom.Time, "HH:mm"), Format(TimeEditTo.Time, "HH:mm"))
             Else
-                CurrentSection.timeInput = New RangeTime
+                newSection.timeInput = New RangeTime
             End If
             If Not isNotChecked(CheckedListBoxDay2) Then
-                CurrentSection.timeInput2.setTime(Format(TimeEditFrom2.Time, "HH:mm"), Format(TimeEditTo2.Time, "HH:mm"))
+                newSection.timeInput2.setTime(Format(TimeEditFrom2.Time, "HH:mm"), Format(TimeEditTo2.Time, "HH:mm"))
             Else
-                CurrentSection.timeInput2 = New RangeTime
+                newSection.timeInput2 = New RangeTime
             End If
         Catch ex As RangeTimeException
             MessageBox.Show(Me, "ใส่เวลาไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            setStatue("ใส่เวลาไม่ถูกต้อง")
+            setStatus("ใส่เวลาไม่ถูกต้อง")
             Exit Sub
         End Try
         ' The caller decides whether the section is accepted. On False the dialog stays open with
         ' the input intact.
-        If FormClassSchedule.addClassSection(CurrentSection, Me) Then
+        If FormClassSchedule.addClassSection(newSection, Me) Then
             DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
@@ -408,12 +406,12 @@ Public Class AddClass
     End Sub
 
     Private Sub selectBuilding(ByVal shortName As String)
-        Dim row As Object
-        For Each row In ComboBoxEditBuildingShortName.Properties.Items
+        Dim building As Object
+        For Each building In ComboBoxEditBuildingShortName.Properties.Items
             ' Exact, case-sensitive match of each item's ToString against the stored short name.
             ' With no match, the selection becomes -1 and new-building mode applies.
-            If String.Compare(row.ToString, shortName) = 0 Then
-                ComboBoxEditBuildingShortName.SelectedItem = row
+            If String.Compare(building.ToString, shortName) = 0 Then
+                ComboBoxEditBuildingShortName.SelectedItem = building
                 Exit Sub
             End If
         Next
@@ -423,7 +421,7 @@ Public Class AddClass
     ''' <summary>
     ''' Restarting the timer clears the message 8 seconds after the latest call, not the first.
     ''' </summary>
-    Public Sub setStatue(ByVal status As String)
+    Public Sub setStatus(ByVal status As String)
         TimerStatus.Stop()
         LabelStatus.Text = status
         TimerStatus.Start()
@@ -443,22 +441,22 @@ Public Class AddClass
         BackgroundWorkerCheckInternet.ReportProgress(0, "กำลังตรวจสอบการเชื่อมต่อ...")
 
         'Determine whether there is a connection.
-        Dim HttpWebRequest1 As Object
+        Dim webRequest As Object
         Try
             ' Falls back to the fixed address when the argument is not a valid URI.
-            HttpWebRequest1 = WebRequest.Create(New Uri(e.Argument.ToString))
+            webRequest = System.Net.WebRequest.Create(New Uri(e.Argument.ToString))
         Catch ex As Exception
-            HttpWebRequest1 = WebRequest.Create(New Uri("https://www.reg.meltaria.ac.th/"))
+            webRequest = System.Net.WebRequest.Create(New Uri("https://www.reg.meltaria.ac.th/"))
         End Try
         ' Any response counts as connected. GetResponse throws on failure and on HTTP error
         ' statuses, and those count as not connected.
         Try
-            Dim HttpWebResponse1 As WebResponse = HttpWebRequest1.GetResponse()
-            HttpWebResponse1.Close()
-            HttpWebRequest1 = Nothing
+            Dim webResponse As System.Net.WebResponse = webRequest.GetResponse()
+            webResponse.Close()
+            webRequest = Nothing
             e.Result = True
         Catch ex As Exception
-            HttpWebRequest1 = Nothing
+            webRequest = Nothing
             e.Result = False
         End Try
     End Sub
@@ -479,11 +477,11 @@ Public Class AddClass
         If CBool(e.Result) Then
             canConnected = True
             ' Clears the checking message left by ProgressChanged.
-            setStatue("")
+            setStatus("")
         Else
             canConnected = False
             MessageBox.Show(Me, "ไม่สามารถเชื่อมต่อระบบได้", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            setStatue("ไม่สามารถเชื่อมต่อระบบได้")
+            setStatus("ไม่สามารถเชื่อมต่อระบบได้")
         End If
     End Sub
 

@@ -75,7 +75,7 @@ Public Class EditClass
     Private Sub SimpleButtonAddBuilding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButtonAddBuilding.Click
         If String.Compare(ComboBoxEditBuildingShortName.Text, String.Empty, False) = 0 Then
             MessageBox.Show(Me, "กรุณาใส่ชื่อย่อตึกเรียน", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            setStatue("กรุณาใส่ชื่อย่อตึกเรียน")
+            setStatus("กรุณาใส่ชื่อย่อตึกเรียน")
             Exit Sub
         End If
         ' BeginUpdate and EndUpdate in Try/Finally keep the list from staying locked if the insert
@@ -91,7 +91,7 @@ Public Class EditClass
                 .EndUpdate()
             End Try
             ComboBoxEditBuildingShortName.SelectedItem = building
-            setStatue(String.Format("เพิ่มตึก {0} {1} เรียบร้อยแล้ว", building.ShortName, building.FullName))
+            setStatus(String.Format("เพิ่มตึก {0} {1} เรียบร้อยแล้ว", building.ShortName, building.FullName))
         End With
     End Sub
 
@@ -115,7 +115,7 @@ Public Class EditClass
                 ComboBoxEditBuildingShortName.SelectedIndex = 0
             End With
 
-            setStatue(String.Format("ลบตึก {0} {1} เรียบร้อยแล้ว", ShortName, FullName))
+            setStatus(String.Format("ลบตึก {0} {1} เรียบร้อยแล้ว", ShortName, FullName))
         End If
     End Sub
 
@@ -164,8 +164,8 @@ Public Class EditClass
             .Clear()
             .BeginUpdate()
             Try
-                For Each bd As Object In Me.BuildingDataSet.Tables("Building").Rows
-                    .Add(New Building(bd.Item("Short Name").ToString.Trim, bd.Item("Full Name").ToString.Trim, bd.Item("Code").trim))
+                For Each row As Object In Me.BuildingDataSet.Tables("Building").Rows
+                    .Add(New Building(row.Item("Short Name").ToString.Trim, row.Item("Full Name").ToString.Trim, row.Item("Code").trim))
                 Next
             Finally
                 .EndUpdate()
@@ -335,7 +335,7 @@ Public Class EditClass
             ' field is read.
             If SpinEditSection.Value = 0 Then
                 MessageBox.Show(Me, "กรุณาใส่ตอนเรียนให้ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                setStatue("กรุณาใส่ตอนเรียนให้ถูกต้อง")
+                setStatus("กรุณาใส่ตอนเรียนให้ถูกต้อง")
                 Exit Sub
             End If
             Dim sectionA As Section = New Section
@@ -405,7 +405,7 @@ Public Class EditClass
 
             Catch ex As RangeTimeException
                 MessageBox.Show(Me, "ใส่เวลาไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                setStatue("ใส่เวลาไม่ถูกต้อง")
+                setStatus("ใส่เวลาไม่ถูกต้อง")
                 Exit Sub
             End Try
 
@@ -421,7 +421,7 @@ Public Class EditClass
                         ' are removed before the new section is added.
                         FormClassSchedule.removeAt(FormClassSchedule.getNode({FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)).getSection(sectionA.section)})(0).FullPath)
                         FormClassSchedule.addSection(sectionA, Me)
-                        FormClassSchedule.setStatue(String.Format("แทนที่วิชา {0} ตอนเรียนที่ {1} เรียบร้อย", FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)), sectionA.section))
+                        FormClassSchedule.setStatus(String.Format("แทนที่วิชา {0} ตอนเรียนที่ {1} เรียบร้อย", FormClassSchedule.Semester(FormClassSchedule.indexOf(sectionA.code)), sectionA.section))
                     Else
                         FormClassSchedule.LabelStatus.Text = ""
                         Exit Sub
@@ -439,7 +439,7 @@ Public Class EditClass
 
             FormClassSchedule.refreshTreeView()
             FormClassSchedule.colorOverlap()
-            FormClassSchedule.setStatue("แก้ไขเรียบร้อย")
+            FormClassSchedule.setStatus("แก้ไขเรียบร้อย")
 
             ' After refreshing, the edited section is reselected and scrolled into view when its
             ' node exists.
@@ -456,11 +456,11 @@ Public Class EditClass
         Else
             If String.IsNullOrEmpty(MaskedTextBoxCode.Text) Then
                 MessageBox.Show(Me, "กรุณาใส่รหัสวิชา", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                setStatue("กรุณาใส่รหัสวิชา")
+                setStatus("กรุณาใส่รหัสวิชา")
                 Exit Sub
             ElseIf (Not RadioButtonChoose.Checked) AndAlso (Not RadioButtonRequire.Checked) Then
                 MessageBox.Show(Me, "กรุณาเลือกแผนการเรียน", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                setStatue("กรุณาเลือกแผนการเรียน")
+                setStatus("กรุณาเลือกแผนการเรียน")
                 Exit Sub
             End If
             Dim subjectA As Subject = FormClassSchedule.subjectAtTreeNode(FormClassSchedule.TreeViewSubject.SelectedNode.FullPath)
@@ -510,15 +510,15 @@ Public Class EditClass
                             End With
                         Next
                     End With
-                    FormClassSchedule.setStatue("แก้ไขเรียบร้อย")
+                    FormClassSchedule.setStatus("แก้ไขเรียบร้อย")
                 Else
                     Dim dlg As DialogResult
                     ' Yes merges with the existing subject, No replaces it, and anything else
                     ' leaves everything unchanged.
                     dlg = MessageBox.Show(Me, String.Format("รหัสวิชา {0} มีอยู่แล้ว{1}ต้องการผสานหรือไม่{2}{3}กด Yes เพื่อผสาน{4}กด No เพื่อแทนที่{5}กด Cancle เพื่อยกเลิก", MaskedTextBoxCode.Text.Trim, vbNewLine, vbNewLine, vbNewLine, vbNewLine, vbNewLine), "ผิดพลาด", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     If dlg = DialogResult.Yes Then
-                        Dim tempSubject_Edit As Subject = New Subject
-                        With tempSubject_Edit
+                        Dim mergedSubject As Subject = New Subject
+                        With mergedSubject
                             .code = MaskedTextBoxCode.Text.Trim
                             .name = TextBoxName.Text.Trim
                             .credit = SpinEditCredit.Value
@@ -544,10 +544,8 @@ Public Class EditClass
                         FormClassSchedule.pushStackUndo()
                         ' Each value mergeSubject yields is converted to Int32 and removed from
                         ' subjectA as a section number.
-                        For Each it As Object In FormClassSchedule.mergeSubject(tempSubject_Edit, subjectA, FormClassSchedule.Semester(FormClassSchedule.indexOf(MaskedTextBoxCode.Text.Trim)))
-                            Dim it2 As Int32
-                            it2 = it
-                            subjectA.removeSection(it2)
+                        For Each sectionNumber As Object In FormClassSchedule.mergeSubject(mergedSubject, subjectA, FormClassSchedule.Semester(FormClassSchedule.indexOf(MaskedTextBoxCode.Text.Trim)))
+                            subjectA.removeSection(sectionNumber)
                         Next
 
                         If subjectA.section.Count = 0 Then
@@ -558,10 +556,10 @@ Public Class EditClass
                         FormClassSchedule.Semester.RemoveAt(FormClassSchedule.indexOf(MaskedTextBoxCode.Text.Trim))
                         ' The merged subject takes subjectA's place, so the tree lookup below
                         ' selects it.
-                        subjectA = tempSubject_Edit
+                        subjectA = mergedSubject
                         FormClassSchedule.Semester.Add(subjectA)
 
-                        FormClassSchedule.setStatue("ผสานเรียบร้อย")
+                        FormClassSchedule.setStatus("ผสานเรียบร้อย")
                     ElseIf dlg = DialogResult.No Then
                         FormClassSchedule.pushStackUndo()
                         ' The existing subject with the target code is removed before subjectA
@@ -604,7 +602,7 @@ Public Class EditClass
                             Next
                         End With
 
-                        FormClassSchedule.setStatue(String.Format("แทนที่วิชา {0} เรียบร้อย", MaskedTextBoxCode.Text.Trim))
+                        FormClassSchedule.setStatus(String.Format("แทนที่วิชา {0} เรียบร้อย", MaskedTextBoxCode.Text.Trim))
                     Else
                         FormClassSchedule.LabelStatus.Text = ""
                         Exit Sub
@@ -613,7 +611,7 @@ Public Class EditClass
 
             Catch ex As RangeTimeException
                 MessageBox.Show(Me, "ใส่เวลาไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                setStatue("ใส่เวลาไม่ถูกต้อง")
+                setStatus("ใส่เวลาไม่ถูกต้อง")
                 Exit Sub
             End Try
 
@@ -635,14 +633,14 @@ Public Class EditClass
     ''' <summary>
     ''' Restarting the timer keeps each message visible for 8000 ms from the latest call.
     ''' </summary>
-    Public Sub setStatue(ByVal status As String)
+    Public Sub setStatus(ByVal status As String)
         TimerStatus.Stop()
         LabelStatus.Text = status
         TimerStatus.Start()
     End Sub
 
     ''' <summary>
-    ''' The timer is one-shot: it clears the status and stops until setStatue starts it again.
+    ''' The timer is one-shot: it clears the status and stops until setStatus starts it again.
     ''' </summary>
     Private Sub TimerStatus_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerStatus.Tick
         LabelStatus.Text = ""
@@ -686,11 +684,11 @@ Public Class EditClass
                 ' cancellation. Otherwise it keeps its previous value.
                 If CBool(e.Result) Then
                     canConnected = True
-                    setStatue("")
+                    setStatus("")
                 Else
                     canConnected = False
                     MessageBox.Show(Me, "ไม่สามารถเชื่อมต่อระบบได้", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    setStatue("ไม่สามารถเชื่อมต่อระบบได้")
+                    setStatus("ไม่สามารถเชื่อมต่อระบบได้")
                 End If
             End If
         End If

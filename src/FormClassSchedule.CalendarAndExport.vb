@@ -14,11 +14,7 @@ Imports DevExpress.Utils.Menu
 Partial Public Class FormClassSchedule
     Inherits System.Windows.Forms.Form
 
-#Region "Feild"
-
-#End Region
-
-#Region "Tree"
+#Region "Calendar"
 
     Private Sub SchedulerControl_DragDrop(sender As Object, e As DragEventArgs) Handles SchedulerControl.DragDrop
         Dim myFiles As Object
@@ -33,7 +29,7 @@ Partial Public Class FormClassSchedule
                 If Not isCorrectFile(fileSource) Then
                     MessageBox.Show(Me, "ไฟล์ไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     myStreamReader.Close()
-                    setStatue("ไฟล์ไม่ถูกต้อง")
+                    setStatus("ไฟล์ไม่ถูกต้อง")
                     Return
                 End If
                 ' The undo snapshot is taken once, before any section is added, so one undo
@@ -63,7 +59,7 @@ Partial Public Class FormClassSchedule
             ' once per section.
             refreshTreeView()
             colorOverlap()
-            setStatue("นำเข้าเรียบร้อย")
+            setStatus("นำเข้าเรียบร้อย")
         End If
     End Sub
 
@@ -72,7 +68,7 @@ Partial Public Class FormClassSchedule
         ' always receives a file list.
         If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.None
-            setStatue("")
+            setStatus("")
             Return
         End If
         Dim myFiles As Object
@@ -85,19 +81,19 @@ Partial Public Class FormClassSchedule
             LabelStatus.Text = "นำเข้า " & e.Data.GetData(DataFormats.FileDrop)(0)
         Else
             e.Effect = DragDropEffects.None
-            setStatue("")
+            setStatus("")
         End If
     End Sub
 
 
-    Public Function getSection(ByVal code As String, ByVal sec As Integer) As Section
+    Public Function getSection(ByVal code As String, ByVal number As Integer) As Section
         For Each subj As Subject In Semester
             ' The code match is case-sensitive because the ignoreCase argument is False. The first
             ' subject with that code wins.
             If String.Compare(subj.code, code, False) = 0 Then
-                For Each sect As Section In subj.section
-                    If sect.section = sec Then
-                        Return sect
+                For Each sec As Section In subj.section
+                    If sec.section = number Then
+                        Return sec
                     End If
                 Next
             End If
@@ -122,10 +118,10 @@ Partial Public Class FormClassSchedule
         ' The first space-separated word of the appointment text is the course code, and the last
         ' word is the section number. For example, "ABC 3" gives code "ABC" and section 3. CInt
         ' throws if the last word is not numeric.
-        Dim sp() As String = app.Subject.Split(" "c)
-        Dim code As String = sp(0).Trim
-        Dim sec As Integer = CInt(sp(sp.Length - 1).Trim)
-        Return getSection(code, sec)
+        Dim words() As String = app.Subject.Split(" "c)
+        Dim code As String = words(0).Trim
+        Dim number As Integer = CInt(words(words.Length - 1).Trim)
+        Return getSection(code, number)
     End Function
 
     Private Sub SchedulerControl_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SchedulerControl.MouseDoubleClick
@@ -188,11 +184,11 @@ Partial Public Class FormClassSchedule
         End If
         If CType(e.Result, Boolean) = True Then
             canConnectBit = True
-            setStatue("")
+            setStatus("")
         Else
             canConnectBit = False
             MessageBox.Show(Me, "ไม่สามารถเชื่อมต่อระบบได้", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            setStatue("ไม่สามารถเชื่อมต่อระบบได้")
+            setStatus("ไม่สามารถเชื่อมต่อระบบได้")
         End If
     End Sub
 
@@ -225,11 +221,11 @@ Partial Public Class FormClassSchedule
         End If
         If CType(e.Result, Boolean) = True Then
             canConnectMap = True
-            setStatue("")
+            setStatus("")
         Else
             canConnectMap = False
             MessageBox.Show(Me, "ไม่สามารถเชื่อมต่อระบบได้", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            setStatue("ไม่สามารถเชื่อมต่อระบบได้")
+            setStatus("ไม่สามารถเชื่อมต่อระบบได้")
         End If
     End Sub
 
@@ -246,7 +242,7 @@ Partial Public Class FormClassSchedule
             removeSelectedNode()
         Else
             MessageBox.Show(Me, "กรุณาเลือกวิชาหรือตอนเรียนที่จะลบ", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            setStatue("กรุณาเลือกวิชาหรือตอนเรียนที่จะลบ")
+            setStatus("กรุณาเลือกวิชาหรือตอนเรียนที่จะลบ")
         End If
     End Sub
 
@@ -359,12 +355,12 @@ Partial Public Class FormClassSchedule
 
     Private Sub ContextMenuTextCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContextMenuTextCopy.Click
         My.Computer.Clipboard.SetText(MemoEditSubject.SelectedText)
-        setStatue("คัดลอกไปยังคลิปบอร์ดแล้ว")
+        setStatus("คัดลอกไปยังคลิปบอร์ดแล้ว")
     End Sub
 
 #End Region
 
-#Region "ScedulerPrinting"
+#Region "Export"
 
     ''' <summary>
     ''' This comparer orders sections by their time period on one day. Ties are broken by section
@@ -382,12 +378,12 @@ Partial Public Class FormClassSchedule
 
         Public Function Compare(x As [Object], y As [Object]) As Integer Implements IComparer.Compare
             Dim result As Integer
-            Dim subX As Section = CType(x, Section)
-            Dim subY As Section = CType(y, Section)
-            result = subX.timePeriod(dayIndex).CompareTo(subY.timePeriod(dayIndex))
+            Dim secX As Section = CType(x, Section)
+            Dim secY As Section = CType(y, Section)
+            result = secX.timePeriod(dayIndex).CompareTo(secY.timePeriod(dayIndex))
             If result = 0 Then
                 ' Subtraction gives the right sign when section numbers are small integers.
-                result = subX.section - subY.section
+                result = secX.section - secY.section
             End If
             Return result
         End Function
@@ -400,8 +396,8 @@ Partial Public Class FormClassSchedule
         ' Tab 0 exports the tree as text and tab 1 exports the scheduler. Any other tab exports
         ' the text view.
         If XtraTabControl.SelectedTabPageIndex = 0 Then
-            Using rep As XtraReportExportPDF = New XtraReportExportPDF(toStringPrintTree(), printFont)
-                rep.ExportToPdf(SaveFileDialogExportPDF.FileName)
+            Using report As New XtraReportExportPDF(toStringPrintTree(), printFont)
+                report.ExportToPdf(SaveFileDialogExportPDF.FileName)
             End Using
         ElseIf XtraTabControl.SelectedTabPageIndex = 1 Then
             ' The layout must be set before exporting. In day view, ArrangeDays keeps whatever
@@ -413,11 +409,11 @@ Partial Public Class FormClassSchedule
             End If
             PrintHelper.ExportToPdf(SchedulerControl, SaveFileDialogExportPDF.FileName)
         Else
-            Using rep As XtraReportExportPDF = New XtraReportExportPDF(toStringPrintText(), printFont)
-                rep.ExportToPdf(SaveFileDialogExportPDF.FileName)
+            Using report As New XtraReportExportPDF(toStringPrintText(), printFont)
+                report.ExportToPdf(SaveFileDialogExportPDF.FileName)
             End Using
         End If
-        setStatue("กำลังเปิดไฟล์...")
+        setStatus("กำลังเปิดไฟล์...")
         ' Starting a process on the file name opens the PDF in its associated application.
         ' Disposing frees only the Process object; the viewer keeps running.
         Using process As System.Diagnostics.Process = New System.Diagnostics.Process()
@@ -431,7 +427,7 @@ Partial Public Class FormClassSchedule
             End If
             process.Start()
         End Using
-        setStatue("ส่งออกเรียบร้อย")
+        setStatus("ส่งออกเรียบร้อย")
     End Sub
 
     Private Sub ToolStripMenuItemExportImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemExportImage.Click
@@ -440,29 +436,29 @@ Partial Public Class FormClassSchedule
         End If
         ' Only these exact extensions choose a format. Anything else, such as ".jpeg" or ".tif",
         ' is written as PNG while keeping the name the user typed.
-        Dim ef As String = IO.Path.GetExtension(SaveFileDialogExportImage.FileName).ToLower()
-        Dim imf As Drawing.Imaging.ImageFormat = Nothing
-        If ef = ".png" Then
-            imf = Drawing.Imaging.ImageFormat.Png
-        ElseIf ef = ".jpg" Then
-            imf = Drawing.Imaging.ImageFormat.Jpeg
-        ElseIf ef = ".gif" Then
-            imf = Drawing.Imaging.ImageFormat.Gif
-        ElseIf ef = ".tiff" Then
-            imf = Drawing.Imaging.ImageFormat.Tiff
-        ElseIf ef = ".bmp" Then
-            imf = Drawing.Imaging.ImageFormat.Bmp
-        ElseIf ef = ".wmf" Then
-            imf = Drawing.Imaging.ImageFormat.Wmf
-        ElseIf ef = ".emf" Then
-            imf = Drawing.Imaging.ImageFormat.Emf
+        Dim extension As String = IO.Path.GetExtension(SaveFileDialogExportImage.FileName).ToLower()
+        Dim format As Drawing.Imaging.ImageFormat = Nothing
+        If extension = ".png" Then
+            format = Drawing.Imaging.ImageFormat.Png
+        ElseIf extension = ".jpg" Then
+            format = Drawing.Imaging.ImageFormat.Jpeg
+        ElseIf extension = ".gif" Then
+            format = Drawing.Imaging.ImageFormat.Gif
+        ElseIf extension = ".tiff" Then
+            format = Drawing.Imaging.ImageFormat.Tiff
+        ElseIf extension = ".bmp" Then
+            format = Drawing.Imaging.ImageFormat.Bmp
+        ElseIf extension = ".wmf" Then
+            format = Drawing.Imaging.ImageFormat.Wmf
+        ElseIf extension = ".emf" Then
+            format = Drawing.Imaging.ImageFormat.Emf
         Else
-            imf = Drawing.Imaging.ImageFormat.Png
+            format = Drawing.Imaging.ImageFormat.Png
         End If
-        Dim opt As New ImageExportOptions(imf)
+        Dim options As New ImageExportOptions(format)
         If XtraTabControl.SelectedTabPageIndex = 0 Then
-            Using rep As XtraReportExportPDF = New XtraReportExportPDF(toStringPrintTree(), printFont)
-                rep.ExportToImage(SaveFileDialogExportImage.FileName, opt)
+            Using report As New XtraReportExportPDF(toStringPrintTree(), printFont)
+                report.ExportToImage(SaveFileDialogExportImage.FileName, options)
             End Using
         ElseIf XtraTabControl.SelectedTabPageIndex = 1 Then
             ' The day arrangement is set before exporting, as in the PDF export. Day view keeps
@@ -472,26 +468,26 @@ Partial Public Class FormClassSchedule
             ElseIf SchedulerControl.ActiveViewType = SchedulerViewType.Week Then
                 printStyleWeekly.ArrangeDays = ArrangeDaysKind.TopToBottom
             End If
-            PrintHelper.ExportToImage(SchedulerControl, SaveFileDialogExportImage.FileName, opt)
+            PrintHelper.ExportToImage(SchedulerControl, SaveFileDialogExportImage.FileName, options)
         Else
-            Using rep As XtraReportExportPDF = New XtraReportExportPDF(toStringPrintText(), printFont)
-                rep.ExportToImage(SaveFileDialogExportImage.FileName, opt)
+            Using report As New XtraReportExportPDF(toStringPrintText(), printFont)
+                report.ExportToImage(SaveFileDialogExportImage.FileName, options)
             End Using
         End If
-        setStatue("ส่งออกเรียบร้อย")
+        setStatus("ส่งออกเรียบร้อย")
     End Sub
 
 #End Region
 
-#Region "ChartFloating"
+#Region "LookAt"
 
     Public Function GetArrayCode() As String()
-        Dim aList As New List(Of String)
+        Dim codes As New List(Of String)
         ' Codes are returned in Semester order, and duplicates are kept.
-        For Each sub2 As Subject In Semester
-            aList.Add(sub2.code)
+        For Each subj As Subject In Semester
+            codes.Add(subj.code)
         Next
-        Return aList.ToArray
+        Return codes.ToArray
     End Function
 
     Private Sub CheckButtonLookAt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckButtonLookAt.CheckedChanged
@@ -540,10 +536,10 @@ Partial Public Class FormClassSchedule
             ' Passing True asks the clipboard to keep the data after this application exits. The
             ' DataObject wrapper names the type as the format, which Mono's clipboard needs.
             Clipboard.SetDataObject(New DataObject(sectionSelected), True)
-            setStatue(String.Format("คัดลอกวิชา {0} {1} ตอนเรียนที่ {2} ไปยังคลิปบอร์ดแล้ว", sectionSelected.code, sectionSelected.name, sectionSelected.section))
+            setStatus(String.Format("คัดลอกวิชา {0} {1} ตอนเรียนที่ {2} ไปยังคลิปบอร์ดแล้ว", sectionSelected.code, sectionSelected.name, sectionSelected.section))
         ElseIf (sectionSelected Is Nothing) AndAlso (Not (subjectSelected Is Nothing)) Then
             Clipboard.SetDataObject(New DataObject(subjectSelected), True)
-            setStatue(String.Format("คัดลอกวิชา {0} {1} ไปยังคลิปบอร์ดแล้ว", subjectSelected.code, subjectSelected.name))
+            setStatus(String.Format("คัดลอกวิชา {0} {1} ไปยังคลิปบอร์ดแล้ว", subjectSelected.code, subjectSelected.name))
         End If
         Cursor = Cursors.Default
     End Sub
@@ -571,17 +567,17 @@ Partial Public Class FormClassSchedule
             addSection(sec, Me)
             refreshTreeView()
             colorOverlap()
-            setStatue(String.Format("วางวิชา {0} {1} ตอนเรียนที่ {2} จากคลิปบอร์ดแล้ว", sec.code, sec.name, sec.section))
+            setStatus(String.Format("วางวิชา {0} {1} ตอนเรียนที่ {2} จากคลิปบอร์ดแล้ว", sec.code, sec.name, sec.section))
         ElseIf (dataObject.GetDataPresent(GetType(Subject))) Then
-            Dim sub2 As Subject = CType(dataObject.GetData(GetType(Subject)), Subject)
+            Dim subj As Subject = CType(dataObject.GetData(GetType(Subject)), Subject)
             ' One undo entry covers every section of the pasted subject.
             pushStackUndo()
-            For Each sec As Section In sub2.section
+            For Each sec As Section In subj.section
                 addSection(sec, Me)
             Next
             refreshTreeView()
             colorOverlap()
-            setStatue(String.Format("วางวิชา {0} {1} จากคลิปบอร์ดแล้ว", sub2.code, sub2.name))
+            setStatus(String.Format("วางวิชา {0} {1} จากคลิปบอร์ดแล้ว", subj.code, subj.name))
         End If
         Cursor = Cursors.Default
     End Sub

@@ -37,7 +37,7 @@ Partial Public Class FormClassSchedule
         Next sub_item
         ics.Append("END:VCALENDAR" & vbCrLf)
         IO.File.WriteAllText(SaveFileDialogExportiCalendar.FileName, ics.ToString)
-        setStatue("ส่งออกเรียบร้อย")
+        setStatus("ส่งออกเรียบร้อย")
     End Sub
 
     ''' <summary>

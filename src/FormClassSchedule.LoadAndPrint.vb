@@ -67,27 +67,27 @@ Partial Public Class FormClassSchedule
                     ToolStripMenuItemSave_Click(sender, e)
                     If askToSave Then Return
                 Case Windows.Forms.DialogResult.Cancel
-                    setStatue("")
+                    setStatus("")
                     Return
                 Case Else
-                    setStatue("")
+                    setStatus("")
             End Select
         End If
 
         Dim path As String = e.Data.GetData(DataFormats.FileDrop)(0).ToString()
-        Using url As New StreamReader(path)
+        Using fileReader As New StreamReader(path)
             ' The whole file is decrypted and parsed before Semester is cleared, so an unreadable
             ' file leaves the open plan untouched.
             If isCorrectFile(path) = False Then
                 MessageBox.Show(Me, "ไฟล์ไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                url.Close()
-                setStatue("ไฟล์ไม่ถูกต้อง")
+                fileReader.Close()
+                setStatus("ไฟล์ไม่ถูกต้อง")
                 Return
             End If
-            Dim load As String = cryp.DecryptData(url.ReadToEnd)
-            url.Close()
+            Dim text As String = cryp.DecryptData(fileReader.ReadToEnd)
+            fileReader.Close()
             Semester.Clear()
-            Using stream As New StringReader(load)
+            Using stream As New StringReader(text)
                 Dim line As String = stream.ReadLine
                 ' The first three lines are education system, term and year; the text is converted
                 ' implicitly to Integer.
@@ -121,7 +121,7 @@ Partial Public Class FormClassSchedule
         ToolStripMenuItemRedo.Enabled = False
         listUndo.Clear()
         ToolStripMenuItemUndo.Enabled = False
-        setStatue("เปิดเรียบร้อย")
+        setStatus("เปิดเรียบร้อย")
         ' The plan now matches the file on disk, so there is nothing to save.
         askToSave = False
     End Sub
@@ -134,12 +134,12 @@ Partial Public Class FormClassSchedule
             LabelStatus.Text = "เปิด " & e.Data.GetData(DataFormats.FileDrop)(0)
         Else
             e.Effect = DragDropEffects.None
-            setStatue("")
+            setStatus("")
         End If
     End Sub
 
     Private Sub FormClassSchedule_DragLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DragLeave
-        setStatue("")
+        setStatus("")
     End Sub
 
     Private Sub FormClassSchedule_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
@@ -193,12 +193,12 @@ Partial Public Class FormClassSchedule
     ''' </summary>
     Private Function isCorrectFile(ByVal path As String) As Boolean
         Try
-            Dim load As String
-            Using url As New StreamReader(path)
-                load = cryp.DecryptData(url.ReadToEnd)
-                url.Close()
+            Dim text As String
+            Using fileReader As New StreamReader(path)
+                text = cryp.DecryptData(fileReader.ReadToEnd)
+                fileReader.Close()
             End Using
-            Using stream As New StringReader(load)
+            Using stream As New StringReader(text)
                 Dim line As String = stream.ReadLine
                 Integer.Parse(line.Trim)
                 line = stream.ReadLine
@@ -226,7 +226,6 @@ Partial Public Class FormClassSchedule
     ''' </summary>
     Public Function addSection(ByRef sectionToAdd As Section, ByRef owner As IWin32Window) As String
         Dim sub1 As New Subject()
-        'check rename
         Try
             If hasSubject(sectionToAdd.code) Then
                 sub1 = Me.Semester.Item(indexOf(sectionToAdd.code))
@@ -315,8 +314,8 @@ Partial Public Class FormClassSchedule
     Private Sub ToolStripMenuItemPrint_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItemPrint.Click
         If XtraTabControl.SelectedTabPageIndex = 0 Then
 
-            Using x As New XtraReportExportPDF(toStringPrintTree(), printFont)
-                x.PrintDialog()
+            Using report As New XtraReportExportPDF(toStringPrintTree(), printFont)
+                report.PrintDialog()
             End Using
 
         ElseIf XtraTabControl.SelectedTabPageIndex = 1 Then
@@ -338,8 +337,8 @@ Partial Public Class FormClassSchedule
 
         Else
 
-            Using x As New XtraReportExportPDF(toStringPrintText(), printFont)
-                x.PrintDialog()
+            Using report As New XtraReportExportPDF(toStringPrintText(), printFont)
+                report.PrintDialog()
             End Using
 
         End If
@@ -348,8 +347,8 @@ Partial Public Class FormClassSchedule
     Private Sub ToolStripMenuItemPreview_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItemPreview.Click
         If XtraTabControl.SelectedTabPageIndex = 0 Then
 
-            Using x As New XtraReportExportPDF(toStringPrintTree(), printFont)
-                x.ShowPreviewDialog()
+            Using report As New XtraReportExportPDF(toStringPrintTree(), printFont)
+                report.ShowPreviewDialog()
             End Using
 
         ElseIf XtraTabControl.SelectedTabPageIndex = 1 Then
@@ -364,8 +363,8 @@ Partial Public Class FormClassSchedule
 
         Else
 
-            Using x As New XtraReportExportPDF(toStringPrintText(), printFont)
-                x.ShowPreviewDialog()
+            Using report As New XtraReportExportPDF(toStringPrintText(), printFont)
+                report.ShowPreviewDialog()
             End Using
 
         End If
@@ -399,12 +398,12 @@ Partial Public Class FormClassSchedule
         Dim builder As New StringBuilder
         ' edu and sem must be 0 to 2 or indexing throws. For the trimester system (edu = 1) the
         ' term is printed as a number instead of a name.
-        Dim str2() As String = {"ทวิภาค", "ตรีภาค", "ทวิภาค-นานาชาติ"}
-        Dim str1() As String = {"ต้น", "ปลาย", "ฤดูร้อน"}
-        Dim str3() As String = {"1", "2", "3"}
-        builder.Append("ระบบการศึกษา " & str2(edu))
+        Dim eduNames() As String = {"ทวิภาค", "ตรีภาค", "ทวิภาค-นานาชาติ"}
+        Dim semNames() As String = {"ต้น", "ปลาย", "ฤดูร้อน"}
+        Dim semNumbers() As String = {"1", "2", "3"}
+        builder.Append("ระบบการศึกษา " & eduNames(edu))
         builder.Append("  ภาคการศึกษา ")
-        If edu = 1 Then builder.Append(str3(sem)) Else builder.Append(str1(sem))
+        If edu = 1 Then builder.Append(semNumbers(sem)) Else builder.Append(semNames(sem))
         builder.Append("  ปีการศึกษา ")
         builder.AppendLine(year)
         builder.AppendLine()
@@ -412,23 +411,23 @@ Partial Public Class FormClassSchedule
             builder.AppendLine(sub1.toStringPrint)
         Next
         builder.AppendLine()
-        Dim str4() As String = {"จันทร์", "อังคาร", "พุธ", "พฤหัสบดี", "ศุกร์", "เสาร์", "อาทิตย์"}
+        Dim dayNames() As String = {"จันทร์", "อังคาร", "พุธ", "พฤหัสบดี", "ศุกร์", "เสาร์", "อาทิตย์"}
         ' Day index 0 is Monday through 6 for Sunday.
         For i As Integer = 0 To 6
-            Dim sec() As Object = secInDay(i)
-            If sec.Length > 0 Then
+            Dim sections() As Object = secInDay(i)
+            If sections.Length > 0 Then
                 builder.Append("วัน")
-                builder.AppendLine(str4(i))
-                For Each se As Section In sec
+                builder.AppendLine(dayNames(i))
+                For Each sec As Section In sections
                     builder.Append("     ")
-                    builder.Append(se.timePeriod(i))
+                    builder.Append(sec.timePeriod(i))
                     ' The second period is printed only when it differs from a default RangeTime.
-                    If se.timePeriod2(i).CompareTo(New RangeTime()) <> 0 Then
+                    If sec.timePeriod2(i).CompareTo(New RangeTime()) <> 0 Then
                         builder.Append(" และ ")
-                        builder.Append(se.timePeriod2(i))
+                        builder.Append(sec.timePeriod2(i))
                     End If
                     builder.Append("   ")
-                    builder.Append(se.toStringPrint)
+                    builder.Append(sec.toStringPrint)
                 Next
                 builder.AppendLine()
             End If
@@ -438,17 +437,17 @@ Partial Public Class FormClassSchedule
 
     Private Function toStringPrintTree() As String
         Dim build As New StringBuilder
-        Dim str1() As String = {"ทวิภาค", "ตรีภาค", "ทวิภาค-นานาชาติ"}
-        Dim str2() As String = {"ต้น", "ปลาย", "ฤดูร้อน"}
-        Dim str3() As String = {"1", "2", "3"}
-        build.Append("ระบบการศึกษา " & str1(edu))
+        Dim eduNames() As String = {"ทวิภาค", "ตรีภาค", "ทวิภาค-นานาชาติ"}
+        Dim semNames() As String = {"ต้น", "ปลาย", "ฤดูร้อน"}
+        Dim semNumbers() As String = {"1", "2", "3"}
+        build.Append("ระบบการศึกษา " & eduNames(edu))
         build.Append("  ภาคการศึกษา ")
-        If edu = 1 Then build.Append(str3(sem)) Else build.Append(str2(sem))
+        If edu = 1 Then build.Append(semNumbers(sem)) Else build.Append(semNames(sem))
         build.Append("  ปีการศึกษา ")
         build.AppendLine(year)
         build.AppendLine()
         For Each sub1 As Subject In Me.Semester
-            ' The subject line has no line break of its own; sections follow each on its own line.
+            ' The subject line ends with its own line break; sections follow each on its own line.
             build.Append(sub1.toStringPrint)
             For Each sec1 As Section In sub1.section
                 build.AppendLine(sec1.toStringPrintTree)
@@ -466,15 +465,14 @@ Partial Public Class FormClassSchedule
         year = Date.Now.ToString("yyyy", New CultureInfo("th-TH").DateTimeFormat)
         ' Only the first .csd argument is tried, whether it loads or not; other arguments are
         ' ignored.
-        For Each s As String In My.Application.CommandLineArgs
-            If String.Equals(System.IO.Path.GetExtension(s).ToLower(), ".csd") Then
-                Dim path As String = s
+        For Each path As String In My.Application.CommandLineArgs
+            If String.Equals(System.IO.Path.GetExtension(path).ToLower(), ".csd") Then
                 If isCorrectFile(path) Then
-                    Using url As New StreamReader(path)
-                        Dim load As String = cryp.DecryptData(url.ReadToEnd)
-                        url.Close()
+                    Using fileReader As New StreamReader(path)
+                        Dim text As String = cryp.DecryptData(fileReader.ReadToEnd)
+                        fileReader.Close()
                         Semester.Clear()
-                        Using stream As New StringReader(load)
+                        Using stream As New StringReader(text)
                             Dim line As String = stream.ReadLine
                             edu = line.Trim
                             line = stream.ReadLine
@@ -525,21 +523,21 @@ Partial Public Class FormClassSchedule
 
 
         SchedulerControl.Start = Date.Now
-        Dim d1, d2 As Date
-        d1 = Date.Now
+        Dim weekStart, weekEnd As Date
+        weekStart = Date.Now
         ' Sunday has DayOfWeek 0, so it steps back six days to the Monday before; any other day
         ' steps back to this week's Monday. For example, Wednesday (3) gives AddDays(-2).
-        If d1.DayOfWeek >= 1 Then
-            d1 = d1.AddDays(1 - d1.DayOfWeek)
+        If weekStart.DayOfWeek >= 1 Then
+            weekStart = weekStart.AddDays(1 - weekStart.DayOfWeek)
         Else
-            d1 = d1.AddDays(1 - d1.DayOfWeek - 7)
+            weekStart = weekStart.AddDays(1 - weekStart.DayOfWeek - 7)
         End If
         ' Ends on the coming Sunday, or today if it is Sunday: Wednesday gives (7 - 3) Mod 7 = 4
         ' days ahead, Sunday gives (7 - 0) Mod 7 = 0.
-        d2 = Date.Now.AddDays((7 - Date.Now.DayOfWeek) Mod 7)
+        weekEnd = Date.Now.AddDays((7 - Date.Now.DayOfWeek) Mod 7)
         ' Navigation is held to this one Monday-to-Sunday week, so the calendar always shows a
         ' single generic week of classes.
-        SchedulerControl.LimitInterval = New TimeInterval(d1, d2)
+        SchedulerControl.LimitInterval = New TimeInterval(weekStart, weekEnd)
         printStyleWeekly = DirectCast(SchedulerControl.PrintStyles(SchedulerPrintStyleKind.Weekly), WeeklyPrintStyle)
         printStyleWeekly.AutoScaleHeadingsFont = True
         printStyleDaily = DirectCast(SchedulerControl.PrintStyles(SchedulerPrintStyleKind.Daily), DailyPrintStyle)

@@ -79,10 +79,10 @@ Partial Public Class FormClassSchedule
             End If
             If errInfo <> "" Then
                 MessageBox.Show(Me, errInfo, "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                setStatue(errInfo)
+                setStatus(errInfo)
                 Return
             End If
-            setStatue("ส่งออกเรียบร้อย")
+            setStatus("ส่งออกเรียบร้อย")
         End If
     End Sub
 
@@ -126,7 +126,7 @@ Partial Public Class FormClassSchedule
                 If Not isCorrectFile(OpenFileDialog.FileName) Then
                     MessageBox.Show(Me, "ไฟล์ไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     sr.Close()
-                    setStatue("ไฟล์ไม่ถูกต้อง")
+                    setStatus("ไฟล์ไม่ถูกต้อง")
                     Exit Sub
                 End If
 
@@ -158,19 +158,19 @@ Partial Public Class FormClassSchedule
             End Using
             refreshTreeView()
             colorOverlap()
-            setStatue("นำเข้าเรียบร้อย")
+            setStatus("นำเข้าเรียบร้อย")
         End If
     End Sub
 
     ''' <summary>
     ''' Each single section import is its own undo step.
     ''' </summary>
-    Public Sub importSection(ByVal secA As Section)
+    Public Sub importSection(ByVal sec As Section)
         pushStackUndo()
-        addSection(secA, Me)
+        addSection(sec, Me)
         refreshTreeView()
         colorOverlap()
-        setStatue("นำเข้าเรียบร้อย")
+        setStatus("นำเข้าเรียบร้อย")
     End Sub
 
     Private Sub ToolStripMenuItemImportRegMeltaria_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemImportRegMeltaria.Click
@@ -227,7 +227,7 @@ Partial Public Class FormClassSchedule
                 End If
             Else
                 MessageBox.Show(Me, "กรุณาเลือกวิชาหรือตอนเรียนที่จะแสดง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                setStatue("กรุณาเลือกวิชาหรือตอนเรียนที่จะแสดง")
+                setStatus("กรุณาเลือกวิชาหรือตอนเรียนที่จะแสดง")
                 ' Same re-entry as above: unchecking runs the Else branch and closes TableWeb.
                 CheckButtonTable.Checked = False
             End If
@@ -307,7 +307,7 @@ Partial Public Class FormClassSchedule
         listUndo.RemoveAt(listUndo.Count - 1)
         refreshTreeView()
         colorOverlap()
-        setStatue("ยกเลิกเรียบร้อย")
+        setStatus("ยกเลิกเรียบร้อย")
         ToolStripMenuItemRedo.Enabled = True
         If listUndo.Count = 0 Then
             ToolStripMenuItemUndo.Enabled = False
@@ -353,7 +353,7 @@ Partial Public Class FormClassSchedule
         Semester = stackRedo.Pop()
         refreshTreeView()
         colorOverlap()
-        setStatue("ทำซ้ำเรียบร้อย")
+        setStatus("ทำซ้ำเรียบร้อย")
         ToolStripMenuItemUndo.Enabled = True
         If stackRedo.Count = 0 Then
             ToolStripMenuItemRedo.Enabled = False
@@ -523,10 +523,10 @@ Partial Public Class FormClassSchedule
         Me.Cursor = Cursors.Default
     End Sub
 
-    Public Function addClassSection(ByVal secA As Section, ByRef owner As IWin32Window) As Boolean
+    Public Function addClassSection(ByVal sec As Section, ByRef owner As IWin32Window) As Boolean
         ' The snapshot is taken before addSection runs.
         pushStackUndo()
-        Dim status As String = addSection(secA, owner)
+        Dim status As String = addSection(sec, owner)
         ' An empty status from addSection means nothing was added. The method returns False before
         ' the tree is rebuilt.
         If String.Equals(status, "") Then
@@ -537,13 +537,13 @@ Partial Public Class FormClassSchedule
         Dim nodes() As Object
         ' The new section is found again among the rebuilt nodes so it can be selected and
         ' scrolled into view.
-        nodes = getNode(New Object() {secA})
+        nodes = getNode(New Object() {sec})
         If nodes.Length > 0 Then
             TreeViewSubject.SelectedNode = CType(nodes(0), TreeNode)
             TreeViewSubject.SelectedNode.EnsureVisible()
             TreeViewSubject.Focus()
         End If
-        setStatue(status)
+        setStatus(status)
         Return True
     End Function
 
@@ -559,7 +559,7 @@ Partial Public Class FormClassSchedule
         TreeViewDblClickHack = New TreeViewDoubleClickHack(TreeViewSubject)
     End Sub
 
-    Public Sub setStatue(ByVal status As String)
+    Public Sub setStatus(ByVal status As String)
         ' Stopping first restarts the countdown. Each new message therefore stays for a full
         ' interval.
         TimerStatus.Stop()
@@ -594,7 +594,7 @@ Partial Public Class FormClassSchedule
     End Sub
 
     Private Sub BackgroundWorkerCheckInternetReg_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorkerCheckInternetReg.ProgressChanged
-        ' This is written directly rather than through setStatue, so it has no timeout and stays
+        ' This is written directly rather than through setStatus, so it has no timeout and stays
         ' until the completion handler replaces it.
         LabelStatus.Text = e.UserState
     End Sub
@@ -609,11 +609,11 @@ Partial Public Class FormClassSchedule
             If e.Result Then
                 canConnectReg = True
                 ' Clears the "checking" message left by ProgressChanged.
-                setStatue("")
+                setStatus("")
             Else
                 canConnectReg = False
                 MessageBox.Show(Me, "ไม่สามารถเชื่อมต่อระบบได้", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                setStatue("ไม่สามารถเชื่อมต่อระบบได้")
+                setStatus("ไม่สามารถเชื่อมต่อระบบได้")
             End If
         End If
     End Sub
@@ -630,7 +630,7 @@ Partial Public Class FormClassSchedule
                 If Not isCorrectFile(FileName) Then
                     MessageBox.Show(Me, "ไฟล์ไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     sr.Close()
-                    setStatue("ไฟล์ไม่ถูกต้อง")
+                    setStatus("ไฟล์ไม่ถูกต้อง")
                     Exit Sub
                 End If
 
@@ -658,7 +658,7 @@ Partial Public Class FormClassSchedule
             End Using
             refreshTreeView()
             colorOverlap()
-            setStatue("นำเข้าเรียบร้อย")
+            setStatus("นำเข้าเรียบร้อย")
         End If
     End Sub
 
@@ -672,7 +672,7 @@ Partial Public Class FormClassSchedule
         Else
             e.Effect = DragDropEffects.None
             ' Clears any leftover drag message.
-            setStatue("")
+            setStatus("")
         End If
     End Sub
 #End Region

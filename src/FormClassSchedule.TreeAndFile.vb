@@ -10,17 +10,15 @@ Partial Public Class FormClassSchedule
     ''' Two subjects clash when their midterms fall on the same date with overlapping times, or
     ''' their finals do.
     ''' </summary>
-    Private Shared Function isOverlapTest(ByVal subA As Object, ByVal subB As Object) As Boolean
-        For index = 0 To 6 Step 1
-            If subA.dayMidterm.Date = subB.dayMidterm.Date AndAlso
-               subA.timeMidterm.isOverlap(subB.timeMidterm) Then
-                Return True
-            End If
-            If subA.dayFinal.Date = subB.dayFinal.Date AndAlso
-               subA.timefinal.isOverlap(subB.timefinal) Then
-                Return True
-            End If
-        Next
+    Private Shared Function isOverlapExam(ByVal subA As Object, ByVal subB As Object) As Boolean
+        If subA.dayMidterm.Date = subB.dayMidterm.Date AndAlso
+           subA.timeMidterm.isOverlap(subB.timeMidterm) Then
+            Return True
+        End If
+        If subA.dayFinal.Date = subB.dayFinal.Date AndAlso
+           subA.timeFinal.isOverlap(subB.timeFinal) Then
+            Return True
+        End If
         Return False
     End Function
 
@@ -32,9 +30,9 @@ Partial Public Class FormClassSchedule
         ' Each unordered pair is tested once. For example, 5 subjects take 10 tests.
         For indexMain As Int32 = 0 To allSubject.Count - 1 Step 1
             For indexSub As Int32 = indexMain + 1 To allSubject.Count - 1 Step 1
-                If isOverlapTest(allSubject(indexMain), allSubject(indexSub)) Then
-                    Dim sub2() As Subject = {CType(allSubject(indexMain), Subject), CType(allSubject(indexSub), Subject)}
-                    subjectOverlapLst.Add(sub2)
+                If isOverlapExam(allSubject(indexMain), allSubject(indexSub)) Then
+                    Dim pair() As Subject = {CType(allSubject(indexMain), Subject), CType(allSubject(indexSub), Subject)}
+                    subjectOverlapLst.Add(pair)
                 End If
             Next indexSub
         Next indexMain
@@ -44,19 +42,19 @@ Partial Public Class FormClassSchedule
 
     Public Sub colorOverlap()
         'subject
-        For Each organSub() As Subject In subjectOverlap()
-            For Each iTemp In getNode(organSub)
-                iTemp.BackColor = Color.PaleTurquoise
-            Next iTemp
-        Next organSub
+        For Each pair() As Subject In subjectOverlap()
+            For Each node In getNode(pair)
+                node.BackColor = Color.PaleTurquoise
+            Next node
+        Next pair
 
         'Section
-        For Each organSection() As Section In sectionOverlap()
-            For Each atreeNode In getNode(organSection)
-                atreeNode.BackColor = Color.Violet
-                atreeNode.EnsureVisible()
-            Next atreeNode
-        Next organSection
+        For Each pair() As Section In sectionOverlap()
+            For Each node In getNode(pair)
+                node.BackColor = Color.Violet
+                node.EnsureVisible()
+            Next node
+        Next pair
     End Sub
 #End Region
 
@@ -116,7 +114,7 @@ Partial Public Class FormClassSchedule
             End If
             Dim secOrSubOfnodeSelect As Object = Nothing
 
-            'get sec of node select to focus after refresh treeview
+            ' The section or subject of that node is found again after the tree is rebuilt.
             If nodeSelect IsNot Nothing Then
                 If nodeSelect.Parent IsNot Nothing Then
                     secOrSubOfnodeSelect = sectionAtTreeNode(nodeSelect.FullPath)
@@ -130,30 +128,29 @@ Partial Public Class FormClassSchedule
             colorOverlap()
 
             If (nodeSelect IsNot Nothing) AndAlso
-               (secOrSubOfnodeSelect IsNot Nothing) AndAlso
-               (nodeSelect IsNot Nothing) Then
+               (secOrSubOfnodeSelect IsNot Nothing) Then
 
-                Dim temp = getNode({secOrSubOfnodeSelect})
-                If temp.Length > 0 Then
-                    TreeViewSubject.SelectedNode = temp(0)
+                Dim nodes = getNode({secOrSubOfnodeSelect})
+                If nodes.Length > 0 Then
+                    TreeViewSubject.SelectedNode = nodes(0)
                     TreeViewSubject.SelectedNode.EnsureVisible()
                     TreeViewSubject.Focus()
                 End If
             End If
 
-            setStatue(String.Format("ลบ {0} เรียบร้อย", name))
+            setStatus(String.Format("ลบ {0} เรียบร้อย", name))
         End If
     End Sub
 
     Public Function getNode(ByVal secOrSub() As Object) As Object()
-        Dim temp As New ArrayList
-        For Each subSelected As Object In secOrSub
-            For Each value As Object In nodeTreeView
+        Dim nodes As New ArrayList
+        For Each wanted As Object In secOrSub
+            For Each entry As Object In nodeTreeView
                 ' Matching is by reference, so only the same Section or Subject instance that
                 ' built the tree is found. An object with no node is skipped, which makes the
                 ' result shorter than the input.
-                If value(0) Is subSelected Then
-                    temp.Add(value(1))
+                If entry(0) Is wanted Then
+                    nodes.Add(entry(1))
                     ' Jumps to the next input object after the first match, so each object yields
                     ' at most one node.
                     GoTo nextloop
@@ -162,7 +159,7 @@ Partial Public Class FormClassSchedule
 nextloop:
         Next
 
-        Return temp.ToArray
+        Return nodes.ToArray
     End Function
 
     Public Sub refreshTreeView()
@@ -184,13 +181,13 @@ nextloop:
 
             ' A subject with no sections gets an empty array here. removeAt deletes a subject once
             ' its last section is removed.
-            Dim subjectNode(sub_item.section.Count - 1) As TreeNode
+            Dim sectionNodes(sub_item.section.Count - 1) As TreeNode
             Dim indexSection As Int32 = 0
             For Each sec As Section In sub_item.section
-                subjectNode(indexSection) = New TreeNode(sec.toString)
-                subjectNode(indexSection).ToolTipText = sec.getToolTip()
+                sectionNodes(indexSection) = New TreeNode(sec.toString)
+                sectionNodes(indexSection).ToolTipText = sec.getToolTip()
 
-                nodeTreeView.Add({sec, subjectNode(indexSection)})
+                nodeTreeView.Add({sec, sectionNodes(indexSection)})
                 indexSection += 1
 
                 For index As Integer = 0 To 6 Step 1
@@ -228,11 +225,10 @@ nextloop:
                 Next index
             Next sec
 
-            Dim topNode As New TreeNode(sub_item.ToString, subjectNode)
+            Dim topNode As New TreeNode(sub_item.ToString, sectionNodes)
             topNode.ToolTipText = sub_item.GetToolTip()
-            Dim current As TreeNode = topNode
-            TreeViewSubject.Nodes.Add(current)
-            nodeTreeView.Add({sub_item, current})
+            TreeViewSubject.Nodes.Add(topNode)
+            nodeTreeView.Add({sub_item, topNode})
 
             ' labelId cycles through 1 to 11, and statusId advances once per full cycle. So the
             ' 12th subject gets label 1 with status 1, which keeps it distinct from the 1st
@@ -314,10 +310,10 @@ nextloop:
         If Not String.IsNullOrEmpty(savePath) Then
             If Not SaveTextToFile(cryp.EncryptData(toStringSave), savePath, errInfo) Then
                 MessageBox.Show(Me, errInfo, "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                setStatue(errInfo)
+                setStatus(errInfo)
                 Return
             End If
-            setStatue("บันทึกเรียบร้อย")
+            setStatus("บันทึกเรียบร้อย")
             askToSave = False
         Else
             ToolStripMenuItemSaveAs_Click(sender, e)
@@ -331,29 +327,27 @@ nextloop:
         Dim errInfo As String = ""
         If Not SaveTextToFile(cryp.EncryptData(toStringSave), savePath, errInfo) Then
             MessageBox.Show(Me, errInfo, "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            setStatue(errInfo)
+            setStatus(errInfo)
             Return
         End If
         Me.Text = String.Format("Class Schedule ({0})", savePath)
-        setStatue("บันทึกเรียบร้อย")
+        setStatus("บันทึกเรียบร้อย")
         askToSave = False
     End Sub
 
-    Private Shared Function SaveTextToFile(ByVal strData As String,
-                                           ByVal FullPath As String,
+    Private Shared Function SaveTextToFile(ByVal text As String,
+                                           ByVal path As String,
                                            Optional ByRef ErrInfo As String = "") As Boolean
-        Dim bAns As Boolean
         Try
             ' Using closes the file on a failed write too.
-            Using objReader As New System.IO.StreamWriter(FullPath)
-                objReader.Write(strData)
+            Using writer As New System.IO.StreamWriter(path)
+                writer.Write(text)
             End Using
             Return True
         Catch Ex As Exception
             ErrInfo = Ex.Message
-            bAns = False
         End Try
-        Return bAns
+        Return False
     End Function
 
     ''' <summary>
@@ -383,9 +377,9 @@ nextloop:
                 ToolStripMenuItemSave_Click(sender, e)
                 If askToSave Then Return
             ElseIf result = MsgBoxResult.Cancel Then
-                setStatue("")
+                setStatus("")
                 Return
-            Else : setStatue("")
+            Else : setStatus("")
             End If
         End If
 
@@ -397,7 +391,7 @@ nextloop:
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Error)
             reader.Close()
-            setStatue("ไฟล์ไม่ถูกต้อง")
+            setStatus("ไฟล์ไม่ถูกต้อง")
             Return
         End If
         Dim allText = cryp.DecryptData(reader.ReadToEnd)
@@ -409,24 +403,24 @@ nextloop:
         subjectSelected = Nothing
 
         Using reader2 As New IO.StringReader(allText)
-            Dim allText2 = reader2.ReadLine
+            Dim line = reader2.ReadLine
 
-            edu = CInt(allText2.Trim)
-            allText2 = reader2.ReadLine
+            edu = CInt(line.Trim)
+            line = reader2.ReadLine
 
-            sem = CInt(allText2.Trim)
-            allText2 = reader2.ReadLine
+            sem = CInt(line.Trim)
+            line = reader2.ReadLine
 
-            year = CInt(allText2.Trim)
-            allText2 = reader2.ReadLine
+            year = CInt(line.Trim)
+            line = reader2.ReadLine
 
             ' Reading stops at the end of the text or at the first blank line.
-            While Not (String.IsNullOrWhiteSpace(allText2))
-                Dim temp As New Section
-                temp.load(allText2)
+            While Not (String.IsNullOrWhiteSpace(line))
+                Dim sec As New Section
+                sec.load(line)
 
-                addSection(temp, Me)
-                allText2 = reader2.ReadLine
+                addSection(sec, Me)
+                line = reader2.ReadLine
             End While
             reader2.Close()
         End Using
@@ -449,7 +443,7 @@ nextloop:
         listUndo.Clear()
         ToolStripMenuItemUndo.Enabled = False
 
-        setStatue("เปิดเรียบร้อย")
+        setStatus("เปิดเรียบร้อย")
         askToSave = False
     End Sub
 
@@ -468,12 +462,12 @@ nextloop:
                 ToolStripMenuItemSave_Click(sender, e)
                 If askToSave Then Return
             ElseIf result = MsgBoxResult.Cancel Then
-                setStatue("")
+                setStatus("")
                 Return
             End If
         End If
 
-        setStatue("")
+        setStatus("")
 
         edu = 0
         sem = 0
@@ -508,24 +502,23 @@ nextloop:
     ''' and the second word of the second part is the section number.
     ''' </summary>
     Public Sub removeAt(ByVal path As String)
-        Dim URLArray() As String = path.Split("\"c)
-        If URLArray.Length = 1 Then
-            Semester.RemoveAt(indexOf(URLArray(0).Trim.Substring(0, URLArray(0).IndexOf(" "))))
+        Dim pathParts() As String = path.Split("\"c)
+        If pathParts.Length = 1 Then
+            Semester.RemoveAt(indexOf(pathParts(0).Trim.Substring(0, pathParts(0).IndexOf(" "))))
         Else
-            Dim temp = Semester(indexOf(URLArray(0).Trim.Split(" "c)(0)))
-            temp.section.RemoveAt(temp.indexOf(URLArray(1).Trim.Split(" "c)(1)))
-            If temp.section.Count = 0 Then
+            Dim sub_item = Semester(indexOf(pathParts(0).Trim.Split(" "c)(0)))
+            sub_item.section.RemoveAt(sub_item.indexOf(pathParts(1).Trim.Split(" "c)(1)))
+            If sub_item.section.Count = 0 Then
                 ' Removing the last section also removes its subject.
-                removeAt(URLArray(0))
+                removeAt(pathParts(0))
             End If
         End If
     End Sub
 
 
     Public Function sectionAtTreeNode(ByVal path As String) As Section
-        Dim sub_item = subjectAtTreeNode(path)
         ' The section number is taken as the second space-separated word of the child node text.
-        Return sub_item.getSection(CInt(path.Split("\")(1).Trim.Split(" ")(1)))
+        Return subjectAtTreeNode(path).getSection(CInt(path.Split("\")(1).Trim.Split(" ")(1)))
     End Function
 
     Public Function subjectAtTreeNode(ByVal path As String) As Subject

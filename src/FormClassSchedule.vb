@@ -59,8 +59,8 @@ Partial Public Class FormClassSchedule
             For j As Integer = i + 1 To sectionCollection.Count - 1
                 If isOverlapClass(sectionCollection(i), sectionCollection(j)) Then
 
-                    Dim array() As Section = {sectionCollection(i), sectionCollection(j)}
-                    OverlapCollection.Add(array)
+                    Dim pair() As Section = {sectionCollection(i), sectionCollection(j)}
+                    OverlapCollection.Add(pair)
                 End If
             Next
         Next
