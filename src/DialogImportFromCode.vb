@@ -138,12 +138,12 @@ Public Class DialogImportFromCode
                 doc.GetElementById("acadyearEfd").SetAttribute("value", year)
                 doc.GetElementById("acadyearEfd").InvokeMember("onChange")
                 doc.GetElementById("courseno").SetAttribute("value", code)
-                For Each e1 As Object In doc.GetElementsByTagName("Input")
-                    Dim tmp As String = e1.GetAttribute("name").ToString
-                    If String.Compare(tmp, "submit", False) = 0 Then
+                For Each element As Object In doc.GetElementsByTagName("Input")
+                    Dim inputName As String = element.GetAttribute("name").ToString
+                    If String.Compare(inputName, "submit", False) = 0 Then
                         ' Kept so Timer2_Tick can submit the same query again.
-                        submitButton = CType(e1, HtmlElement)
-                        e1.InvokeMember("click")
+                        submitButton = CType(element, HtmlElement)
+                        element.InvokeMember("click")
                         Exit For
                     End If
                 Next
@@ -175,18 +175,18 @@ Public Class DialogImportFromCode
             If web1Finished Then
                 Dim ele As HtmlElement = WebBrowser2.Document.GetElementById("Table2")
                 If ele IsNot Nothing Then
-                    Dim stxt As String = ele.GetElementsByTagName("tr")(1).InnerText
+                    Dim rowText As String = ele.GetElementsByTagName("tr")(1).InnerText
                     ' Reads the four characters just before the first "/" of the second row (for
                     ' example, "2567/1" gives 2567) and compares them with the selected year. A
                     ' course listed for another year, or with no year before a "/", is marked red.
-                    Dim year As Decimal = If(stxt.IndexOf("/"c) >= 4, CType(stxt.Substring(stxt.IndexOf("/"c) - 4, 4), Decimal), 0)
-                    If year = SpinEditYear.Value Then
+                    Dim pageYear As Decimal = If(rowText.IndexOf("/"c) >= 4, CType(rowText.Substring(rowText.IndexOf("/"c) - 4, 4), Decimal), 0)
+                    If pageYear = SpinEditYear.Value Then
                         WebBrowser2.Visible = True
                         isMaxed = True
                         Me.Width = widthPrev
                         ' WebBrowser2 is docked right and takes all the width beyond the minimum
                         ' form width (for example, 750 - 213 = 537).
-                        WebBrowser2.Width = CType(Me.Width - Me.MinimumSize.Width, Integer)
+                        WebBrowser2.Width = Me.Width - Me.MinimumSize.Width
                         If isChecking Then
                             currSelect.BackColor = Color.FromArgb(255, 255, 153)
                             checkFinished = True
@@ -225,30 +225,30 @@ Public Class DialogImportFromCode
         Try
             ' Cancel skips this course but still sets importFinished, so the loop in
             ' OK_Button_Click moves on to the next box.
-            Dim dlg As Integer = ImportSetting.ShowDialog(Me, "ตั้งค่าการนำเข้าวิชา " & currImport.Text.Trim)
-            If dlg = Windows.Forms.DialogResult.Cancel Then
+            Dim result As Integer = ImportSetting.ShowDialog(Me, "ตั้งค่าการนำเข้าวิชา " & currImport.Text.Trim)
+            If result = Windows.Forms.DialogResult.Cancel Then
                 importFinished = True
                 Return
             End If
             ' Called once per course, before any of its sections are added.
             FormClassSchedule.pushStackUndo()
             Dim s As New Section
-            Dim element0 As HtmlElement = WebBrowser2.Document.GetElementById("Table2")
-            s.code = element0.GetElementsByTagName("font")(3).InnerText.Trim
+            Dim table2 As HtmlElement = WebBrowser2.Document.GetElementById("Table2")
+            s.code = table2.GetElementsByTagName("font")(3).InnerText.Trim
             ' Backslashes in the course name become forward slashes.
-            s.name = element0.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
-            s.credit = CType(element0.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim, Integer)
+            s.name = table2.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
+            s.credit = CType(table2.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim, Integer)
             s.require = ImportSetting.require
-            Dim element As HtmlElement = WebBrowser2.Document.GetElementById("Table4")
-            Dim tmp As HtmlElementCollection = element.GetElementsByTagName("font")
-            Dim textMid As String = tmp(1).InnerText.Trim
+            Dim table4 As HtmlElement = WebBrowser2.Document.GetElementById("Table4")
+            Dim examFonts As HtmlElementCollection = table4.GetElementsByTagName("font")
+            Dim textMid As String = examFonts(1).InnerText.Trim
             Dim textEnd As String
             ' With five font elements, the final exam text is split over the last two. They are
             ' joined with no space between them.
-            If tmp.Count = 5 Then
-                textEnd = tmp(3).InnerText.Trim + tmp(4).InnerText.Trim
+            If examFonts.Count = 5 Then
+                textEnd = examFonts(3).InnerText.Trim + examFonts(4).InnerText.Trim
             Else
-                textEnd = tmp(3).InnerText.Trim
+                textEnd = examFonts(3).InnerText.Trim
             End If
             s.dayMidterm = dayIn(textMid)
             s.timeMidterm = timeIn(textMid)
@@ -259,27 +259,27 @@ Public Class DialogImportFromCode
             ' Section rows start at the third row of Table3.
             Dim row As HtmlElement = table.GetElementsByTagName("tr")(2)
             Do Until row Is Nothing
-                Dim rows As HtmlElementCollection = row.GetElementsByTagName("td")
-                Dim meltaria As String() = {"MO", "TU", "WE", "TH", "FR", "SA", "SU"}
+                Dim cells As HtmlElementCollection = row.GetElementsByTagName("td")
+                Dim dayCodes As String() = {"MO", "TU", "WE", "TH", "FR", "SA", "SU"}
                 ' A 10-cell row opens a new section and carries its number in cell 1. A 9-cell row
                 ' or any other row adds a second meeting to the same section and fills the fields
                 ' ending in 2; its day is in cell 3 or cell 2 respectively.
-                If rows.Count = 10 Then
-                    s.section = CType(rows(1).InnerText.Trim, Integer)
+                If cells.Count = 10 Then
+                    s.section = CType(cells(1).InnerText.Trim, Integer)
 
-                    Dim day As String = rows(3).InnerText
+                    Dim day As String = cells(3).InnerText
                     ' A cell containing "AR" leaves the matching field unset.
                     If Not day.Contains("AR") Then
 
-                        ' meltaria index i matches day index i, starting with Monday. A cell listing
+                        ' dayCodes index i matches day index i, starting with Monday. A cell listing
                         ' several days sets a flag for each one.
                         For i As Integer = 0 To 6
-                            If day.Contains(meltaria(i)) Then
+                            If day.Contains(dayCodes(i)) Then
                                 s.day(i) = True
                                 s.dayInput(i) = True
                             End If
                         Next
-                        Dim time As String = rows(4).InnerText.Trim
+                        Dim time As String = cells(4).InnerText.Trim
                         If Not time.Contains("AR") Then
                             s.timeInput.loadSetTime(time)
                             For i As Integer = 0 To 6
@@ -289,25 +289,25 @@ Public Class DialogImportFromCode
                             Next
                         End If
                     End If
-                    Dim building As String = rows(5).InnerText.Trim
+                    Dim building As String = cells(5).InnerText.Trim
                     If Not building.Contains("AR") Then
                         s.building = building
                     End If
-                    Dim room As String = rows(6).InnerText.Trim
+                    Dim room As String = cells(6).InnerText.Trim
                     If Not room.Contains("AR") Then
                         s.room = room
                     End If
-                    s.teacher = rows(7).InnerText.Trim
-                ElseIf rows.Count = 9 Then
-                    Dim day As String = rows(3).InnerText
+                    s.teacher = cells(7).InnerText.Trim
+                ElseIf cells.Count = 9 Then
+                    Dim day As String = cells(3).InnerText
                     If Not day.Contains("AR") Then
                         For i As Integer = 0 To 6
-                            If day.Contains(meltaria(i)) Then
+                            If day.Contains(dayCodes(i)) Then
                                 s.day(i) = True
                                 s.dayInput2(i) = True
                             End If
                         Next
-                        Dim time As String = rows(4).InnerText.Trim
+                        Dim time As String = cells(4).InnerText.Trim
                         If Not time.Contains("AR") Then
                             s.timeInput2.loadSetTime(time)
                             For i As Integer = 0 To 6
@@ -317,25 +317,25 @@ Public Class DialogImportFromCode
                             Next
                         End If
                     End If
-                    Dim building As String = rows(5).InnerText.Trim
+                    Dim building As String = cells(5).InnerText.Trim
                     If Not building.Contains("AR") Then
                         s.building = building
                     End If
-                    Dim room As String = rows(6).InnerText.Trim
+                    Dim room As String = cells(6).InnerText.Trim
                     If Not room.Contains("AR") Then
                         s.room = room
                     End If
-                    s.teacher = rows(7).InnerText.Trim
+                    s.teacher = cells(7).InnerText.Trim
                 Else
-                    Dim day As String = rows(2).InnerText
+                    Dim day As String = cells(2).InnerText
                     If Not day.Contains("AR") Then
                         For i As Integer = 0 To 6
-                            If day.Contains(meltaria(i)) Then
+                            If day.Contains(dayCodes(i)) Then
                                 s.day(i) = True
                                 s.dayInput2(i) = True
                             End If
                         Next
-                        Dim time As String = rows(3).InnerText.Trim
+                        Dim time As String = cells(3).InnerText.Trim
                         If Not time.Contains("AR") Then
                             s.timeInput2.loadSetTime(time)
                             For i As Integer = 0 To 6
@@ -346,15 +346,15 @@ Public Class DialogImportFromCode
                         End If
                     End If
 
-                    Dim building As String = rows(4).InnerText.Trim
+                    Dim building As String = cells(4).InnerText.Trim
                     If Not building.Contains("AR") Then
                         s.building = building
                     End If
-                    Dim room As String = rows(5).InnerText.Trim
+                    Dim room As String = cells(5).InnerText.Trim
                     If Not room.Contains("AR") Then
                         s.room = room
                     End If
-                    s.teacher = rows(6).InnerText.Trim
+                    s.teacher = cells(6).InnerText.Trim
                 End If
                 ' The section built so far is added when the next row starts another section or
                 ' when there are no more rows. s is then rebuilt with the course-wide fields,
@@ -367,9 +367,9 @@ Public Class DialogImportFromCode
                             FormClassSchedule.importSection(s)
                         End If
                         s = New Section
-                        s.code = element0.GetElementsByTagName("font")(3).InnerText.Trim
-                        s.name = element0.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
-                        s.credit = CType(element0.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim, Integer)
+                        s.code = table2.GetElementsByTagName("font")(3).InnerText.Trim
+                        s.name = table2.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
+                        s.credit = CType(table2.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim, Integer)
                         s.require = ImportSetting.require
                         s.dayMidterm = dayIn(textMid)
                         s.timeMidterm = timeIn(textMid)
@@ -381,9 +381,9 @@ Public Class DialogImportFromCode
                         FormClassSchedule.importSection(s)
                     End If
                     s = New Section
-                    s.code = element0.GetElementsByTagName("font")(3).InnerText.Trim
-                    s.name = element0.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
-                    s.credit = CType(element0.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim, Integer)
+                    s.code = table2.GetElementsByTagName("font")(3).InnerText.Trim
+                    s.name = table2.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
+                    s.credit = CType(table2.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim, Integer)
                     s.require = ImportSetting.require
                     s.dayMidterm = dayIn(textMid)
                     s.timeMidterm = timeIn(textMid)
@@ -411,11 +411,11 @@ Public Class DialogImportFromCode
         dayIn = CDate("00:00")
         Try
             If Not dayAndTime.Contains("TDF") Then
-                Dim tmp As String() = dayAndTime.Split(New Char() {" "c})
+                Dim tokens As String() = dayAndTime.Split(New Char() {" "c})
                 ' Index 0 is a filler so that each abbreviation maps to its month number, 1 to 12.
                 ' CDate reads the joined "d/m/y" string in the current culture's date order.
                 Dim monthName As String() = {"", "ม.ค.", "ก.พ.", "มี.ค.", "เม.ย.", "พ.ค.", "มิ.ย.", "ก.ค.", "ส.ค.", "ก.ย.", "ต.ค.", "พ.ย.", "ธ.ค."}
-                dayIn = CDate(String.Format("{0}/{1}/{2}", tmp(0).Trim, Array.IndexOf(monthName, tmp(1).Trim), tmp(2).Trim))
+                dayIn = CDate(String.Format("{0}/{1}/{2}", tokens(0).Trim, Array.IndexOf(monthName, tokens(1).Trim), tokens(2).Trim))
             End If
         Catch ex As Exception
             dayIn = CDate("00:00")
@@ -430,9 +430,9 @@ Public Class DialogImportFromCode
         timeIn = New RangeTime
         Try
             If Not dayAndTime.Contains("TDF") Then
-                Dim dayTime As String = dayAndTime.Split(New Char() {" "c})(4)
-                Dim tmp As String() = dayTime.Split(New Char() {"-"c})
-                timeIn.setTime(tmp(0).Trim, tmp(1).Trim)
+                Dim timeRange As String = dayAndTime.Split(New Char() {" "c})(4)
+                Dim times As String() = timeRange.Split(New Char() {"-"c})
+                timeIn.setTime(times(0).Trim, times(1).Trim)
             End If
         Catch ex As Exception
             timeIn = New RangeTime
@@ -629,7 +629,7 @@ Public Class DialogImportFromCode
     Private Sub ComboBoxEdu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxEdu.SelectedIndexChanged
         edu = ComboBoxEdu.SelectedIndex
         ' The selected semester index is restored after the labels are replaced.
-        Dim tmp As Integer = ComboBoxSem.SelectedIndex
+        Dim selectedSem As Integer = ComboBoxSem.SelectedIndex
         ' Index 1 labels its semesters 1, 2 and 3; the other systems use the three named terms.
         If ComboBoxEdu.SelectedIndex = 1 Then
             ComboBoxSem.Items(0) = "1"
@@ -640,7 +640,7 @@ Public Class DialogImportFromCode
             ComboBoxSem.Items(1) = "ปลาย"
             ComboBoxSem.Items(2) = "ฤดูร้อน"
         End If
-        ComboBoxSem.SelectedIndex = tmp
+        ComboBoxSem.SelectedIndex = selectedSem
         If loadfinished Then
             isSettingChanging = True
             webFinished = False
@@ -673,7 +673,7 @@ Public Class DialogImportFromCode
     Private isSettingChanging As Boolean
 
     Private Sub DialogImportFromCode_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
-        WebBrowser2.Width = CType(Me.Width - Me.MinimumSize.Width, Integer)
+        WebBrowser2.Width = Me.Width - Me.MinimumSize.Width
         ' Tracks the width the user sets while the panel is shown.
         If isMaxed Then widthPrev = Me.Width
     End Sub

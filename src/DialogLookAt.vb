@@ -28,18 +28,18 @@ Public Class DialogLookAt
             For Each textEditCode As TextEdit In allTextEditCode
                 textEditCode.Enabled = False
             Next
-            For Each imXX As TextEdit In allTextEditCode
+            For Each textEditCode As TextEdit In allTextEditCode
                 ' The back colour is the state of each box. Yellow means the course page was
                 ' found, red means not found, white means no full code, and green means a seat
                 ' snapshot has been taken. Only yellow boxes get a snapshot here, and Timer1 only
                 ' rechecks green ones.
-                If imXX.BackColor = Color.FromArgb(255, 255, 153) Then
+                If textEditCode.BackColor = Color.FromArgb(255, 255, 153) Then
                     ' Timer2 refreshes WebBrowser2, so it is paused during each wait to keep a
                     ' reload from replacing the page being read.
                     Timer2.Enabled = False
                     webFinished = False
-                    currImport = imXX
-                    toSubject(imXX.Text.Trim)
+                    currImport = textEditCode
+                    toSubject(textEditCode.Text.Trim)
                     ' The page loads through DocumentCompleted on this same thread, so the loop
                     ' pumps messages until WebBrowser2's handler sets webFinished. That only
                     ' happens while isLooking is True, which is why it is set first.
@@ -343,9 +343,9 @@ Public Class DialogLookAt
             Dim tb3td As HtmlElementCollection = tb3Tr.GetElementsByTagName("td")
             If tb3td.Count = 10 Then
                 Dim section As Int32 = tb3td(1).InnerText.Trim
-                Dim textt As String = tb3td(9).InnerText.Trim
-                Dim currStud As Int32 = textt.Split("/"c)(0)
-                Dim totalStud As Int32 = textt.Split("/"c)(1)
+                Dim seatsText As String = tb3td(9).InnerText.Trim
+                Dim currStud As Int32 = seatsText.Split("/"c)(0)
+                Dim totalStud As Int32 = seatsText.Split("/"c)(1)
                 If subjectCheck.ContainsKey(subjectCode) Then
                     Dim sectionData As Dictionary(Of Int32, Int32()) = subjectCheck(subjectCode)
                     If sectionData.ContainsKey(section) Then
@@ -354,9 +354,9 @@ Public Class DialogLookAt
                         sectionData.Add(section, {currStud, totalStud})
                     End If
                 Else
-                    Dim tmp As New Dictionary(Of Int32, Int32())
-                    tmp.Add(section, {currStud, totalStud})
-                    subjectCheck.Add(subjectCode, tmp)
+                    Dim sectionData As New Dictionary(Of Int32, Int32())
+                    sectionData.Add(section, {currStud, totalStud})
+                    subjectCheck.Add(subjectCode, sectionData)
                 End If
                 ' The name is stored from the first load only. A section seen again has its counts
                 ' overwritten.
@@ -376,22 +376,22 @@ Public Class DialogLookAt
         Timer1.Enabled = False
         Timer2.Enabled = False
         Dim sb As New StringBuilder
-        For Each imX As TextEdit In allTextEditCode
-            If imX.BackColor = Color.FromArgb(153, 255, 153) Then
+        For Each textEditCode As TextEdit In allTextEditCode
+            If textEditCode.BackColor = Color.FromArgb(153, 255, 153) Then
                 webFinished = False
-                currImport = imX
-                toSubject(imX.Text.Trim)
+                currImport = textEditCode
+                toSubject(textEditCode.Text.Trim)
                 Do Until webFinished OrElse Not isLooking
                     Application.DoEvents()
                 Loop
                 ' Stopped while the page loads, the pass ends without reading it.
                 If Not isLooking Then Exit For
                 lookAtFinished = False
-                Dim tmp As String = lookAtThis(imX.Text)
+                Dim report As String = lookAtThis(textEditCode.Text)
                 Do Until lookAtFinished OrElse Not isLooking
                     Application.DoEvents()
                 Loop
-                sb.AppendLine(tmp)
+                sb.AppendLine(report)
             End If
             ' Stopping clears isLooking, which ends both waits and the pass.
             If Not isLooking Then Exit For
@@ -410,7 +410,7 @@ Public Class DialogLookAt
     Private Function lookAtThis(codeNo As String) As String
         ' The lookup uses the box text, so it must equal the course code read from the page in
         ' lookThisWeb.
-        Dim subjectCodeArr As Dictionary(Of Int32, Int32()) = subjectCheck(codeNo)
+        Dim sectionData As Dictionary(Of Int32, Int32()) = subjectCheck(codeNo)
         Dim tb2 As HtmlElement = WebBrowser2.Document.GetElementById("Table2")
         If tb2 IsNot Nothing Then
             Dim sb As StringBuilder = New StringBuilder
@@ -422,14 +422,14 @@ Public Class DialogLookAt
                     Dim section As Int32 = tb3td(1).InnerText.Trim
                     ' Only sections present in the first snapshot are compared. Sections that
                     ' appear later are ignored.
-                    If subjectCodeArr.ContainsKey(section) Then
-                        Dim data As Int32() = subjectCodeArr(section)
+                    If sectionData.ContainsKey(section) Then
+                        Dim data As Int32() = sectionData(section)
                         Dim oldCurr, oldTotal As Int32
                         oldCurr = data(0)
                         oldTotal = data(1)
-                        Dim textt As String = tb3td(9).InnerText.Trim
-                        Dim currStud As Int32 = textt.Split("/"c)(0).Trim
-                        Dim totalStud As Int32 = textt.Split("/"c)(1).Trim
+                        Dim seatsText As String = tb3td(9).InnerText.Trim
+                        Dim currStud As Int32 = seatsText.Split("/"c)(0).Trim
+                        Dim totalStud As Int32 = seatsText.Split("/"c)(1).Trim
                         ' Free seats are total minus enrolled. For example, 35/40 before and 33/42
                         ' now is 5 free against 9, so the report says 4 more. The stored pair is
                         ' then replaced, so each report is relative to the previous check.
@@ -446,7 +446,7 @@ Public Class DialogLookAt
                             sb.Append(oldTotal - oldCurr - (totalStud - currStud))
                             sb.AppendLine(" ที่")
                         End If
-                        subjectCodeArr(section) = {currStud, totalStud}
+                        sectionData(section) = {currStud, totalStud}
                     End If
                 End If
                 tb3Tr = NextRow(tb3Tr)

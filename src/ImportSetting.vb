@@ -6,27 +6,26 @@ Public Class ImportSetting
     Public section As New ArrayList
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim a As Integer
-        Dim b As Integer
+        Dim rangeStart As Integer
+        Dim rangeEnd As Integer
         'check section input
         If Not RadioButtonAllSection.Checked Then
             ' Cleared on every OK so numbers from an earlier OK don't carry over; Load clears it
             ' too.
             section.Clear()
-            Dim sec = TextEditSection.Text
-            Dim spsec = sec.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
-            For Each s As String In spsec
+            Dim entries = TextEditSection.Text.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
+            For Each s As String In entries
                 ' A range expands inclusively: "3-5" adds 3, 4 and 5.
                 If s.Contains("-") Then
-                    a = CInt(s.Split("-")(0).Trim)
-                    b = CInt(s.Split("-")(1).Trim)
+                    rangeStart = CInt(s.Split("-")(0).Trim)
+                    rangeEnd = CInt(s.Split("-")(1).Trim)
                     ' A reversed range warns and returns with the dialog still open, keeping the
                     ' entries added so far.
-                    If a > b Then
+                    If rangeStart > rangeEnd Then
                         MessageBox.Show(Me, "ใส่ตอนเรียนไม่ถูกต้อง", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
-                    For i As Integer = a To b
+                    For i As Integer = rangeStart To rangeEnd
                         section.Add(i)
                     Next
                 Else
