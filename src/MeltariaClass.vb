@@ -37,10 +37,10 @@ Public Class MeltariaClass
                 doc.GetElementById("semester").InvokeMember("onChange")
                 doc.GetElementById("acadyearEfd").SetAttribute("value", year)
                 doc.GetElementById("acadyearEfd").InvokeMember("onChange")
-                Dim temp As String
+                Dim inputName As String
                 For Each element As Object In doc.GetElementsByTagName("Input")
-                    temp = element.GetAttribute("name").ToString
-                    If String.Compare(temp, "submit", False) = 0 Then
+                    inputName = element.GetAttribute("name").ToString
+                    If String.Compare(inputName, "submit", False) = 0 Then
                         submitButton = element
                         Exit For
                     End If
@@ -78,7 +78,7 @@ Public Class MeltariaClass
     Private Sub SimpleButtonImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButtonImport.Click
         Try
             Dim result As Integer = ImportSetting.ShowDialog(Me)
-            If result = MsgBoxResult.Cancel Then
+            If result = Windows.Forms.DialogResult.Cancel Then
                 Return
             End If
 
@@ -94,142 +94,142 @@ Public Class MeltariaClass
             currentSection.require = ImportSetting.require
 
             Dim eleTable4 As HtmlElement = doc.GetElementById("Table4")
-            Dim eleTable4Col As HtmlElementCollection = eleTable4.GetElementsByTagName("font")
-            Dim __final_midterm As String = eleTable4Col(1).InnerText.Trim
-            Dim __final_final As String
-            If eleTable4Col.Count = 5 Then
-                __final_final = eleTable4Col(3).InnerText.Trim & eleTable4Col(4).InnerText.Trim
+            Dim examFonts As HtmlElementCollection = eleTable4.GetElementsByTagName("font")
+            Dim textMid As String = examFonts(1).InnerText.Trim
+            Dim textEnd As String
+            If examFonts.Count = 5 Then
+                textEnd = examFonts(3).InnerText.Trim & examFonts(4).InnerText.Trim
             Else
-                __final_final = eleTable4Col(3).InnerText.Trim
+                textEnd = examFonts(3).InnerText.Trim
             End If
 
-            currentSection.dayMidterm = dayIn(__final_midterm)
-            currentSection.timeMidterm = timeIn(__final_midterm)
+            currentSection.dayMidterm = dayIn(textMid)
+            currentSection.timeMidterm = timeIn(textMid)
 
-            currentSection.dayFinal = dayIn(__final_final)
-            currentSection.timeFinal = timeIn(__final_final)
+            currentSection.dayFinal = dayIn(textEnd)
+            currentSection.timeFinal = timeIn(textEnd)
 
             Dim eleTable3 As HtmlElement = doc.GetElementById("Table3")
             Dim eleTr As HtmlElement = eleTable3.GetElementsByTagName("tr")(2)
-            Dim content As HtmlElementCollection
+            Dim cells As HtmlElementCollection
 
             Do While eleTr IsNot Nothing
-                content = eleTr.GetElementsByTagName("td")
+                cells = eleTr.GetElementsByTagName("td")
                 Dim daycode As String() = {"MO", "TU", "WE", "TH", "FR", "SA", "SU"}
-                If content.Count = 10 Then
-                    currentSection.section = content(1).InnerText.Trim
+                If cells.Count = 10 Then
+                    currentSection.section = cells(1).InnerText.Trim
 
                     'day
-                    Dim __day As String = content(3).InnerText
-                    If Not __day.Contains("AR") Then
+                    Dim day As String = cells(3).InnerText
+                    If Not day.Contains("AR") Then
                         For i As Integer = 0 To 6
-                            If __day.Contains(daycode(i)) Then
+                            If day.Contains(daycode(i)) Then
                                 currentSection.day(i) = True
                                 currentSection.dayInput(i) = True
                             End If
                         Next
 
                         'time
-                        Dim __time As String = content(4).InnerText.Trim
-                        If Not __time.Contains("AR") Then
-                            currentSection.timeInput.loadSetTime(__time)
+                        Dim time As String = cells(4).InnerText.Trim
+                        If Not time.Contains("AR") Then
+                            currentSection.timeInput.loadSetTime(time)
                             For i As Integer = 0 To 6
                                 If currentSection.dayInput(i) Then
-                                    currentSection.timePeriod(i).loadSetTime(__time)
+                                    currentSection.timePeriod(i).loadSetTime(time)
                                 End If
                             Next
                         End If
                     End If
 
                     'Building
-                    Dim __building As String = content(5).InnerText.Trim
-                    If Not __building.Contains("AR") Then
-                        currentSection.building = __building
+                    Dim building As String = cells(5).InnerText.Trim
+                    If Not building.Contains("AR") Then
+                        currentSection.building = building
                     End If
 
                     'Room
-                    Dim __room As String = content(6).InnerText.Trim
-                    If Not __room.Contains("AR") Then
-                        currentSection.room = __room
+                    Dim room As String = cells(6).InnerText.Trim
+                    If Not room.Contains("AR") Then
+                        currentSection.room = room
                     End If
 
                     'Teacher
-                    currentSection.teacher = content(7).InnerText.Trim
+                    currentSection.teacher = cells(7).InnerText.Trim
 
-                ElseIf content.Count = 9 Then
+                ElseIf cells.Count = 9 Then
                     'day
-                    Dim __day As String = content(3).InnerText
-                    If Not __day.Contains("AR") Then
+                    Dim day As String = cells(3).InnerText
+                    If Not day.Contains("AR") Then
                         For i As Integer = 0 To 6
-                            If __day.Contains(daycode(i)) Then
+                            If day.Contains(daycode(i)) Then
                                 currentSection.day(i) = True
                                 currentSection.dayInput2(i) = True
                             End If
                         Next
 
                         'time
-                        Dim __time As String = content(4).InnerText.Trim
-                        If Not __time.Contains("AR") Then
-                            currentSection.timeInput2.loadSetTime(__time)
+                        Dim time As String = cells(4).InnerText.Trim
+                        If Not time.Contains("AR") Then
+                            currentSection.timeInput2.loadSetTime(time)
                             For i As Integer = 0 To 6
                                 If currentSection.dayInput2(i) Then
-                                    currentSection.timePeriod2(i) = currentSection.timePeriod(i).loadAddTime(__time)
+                                    currentSection.timePeriod2(i) = currentSection.timePeriod(i).loadAddTime(time)
                                 End If
                             Next
                         End If
                     End If
 
                     'Building
-                    Dim __building As String = content(5).InnerText.Trim
-                    If Not __building.Contains("AR") Then
-                        currentSection.building = __building
+                    Dim building As String = cells(5).InnerText.Trim
+                    If Not building.Contains("AR") Then
+                        currentSection.building = building
                     End If
 
                     'Room
-                    Dim __room As String = content(6).InnerText.Trim
-                    If Not __room.Contains("AR") Then
-                        currentSection.room = __room
+                    Dim room As String = cells(6).InnerText.Trim
+                    If Not room.Contains("AR") Then
+                        currentSection.room = room
                     End If
 
                     'Teacher
-                    currentSection.teacher = content(7).InnerText.Trim
+                    currentSection.teacher = cells(7).InnerText.Trim
                 Else
                     'day
-                    Dim __day As String = content(2).InnerText
-                    If Not __day.Contains("AR") Then
+                    Dim day As String = cells(2).InnerText
+                    If Not day.Contains("AR") Then
                         For i As Integer = 0 To 6
-                            If __day.Contains(daycode(i)) Then
+                            If day.Contains(daycode(i)) Then
                                 currentSection.day(i) = True
                                 currentSection.dayInput2(i) = True
                             End If
                         Next
 
                         'time
-                        Dim __time As String = content(3).InnerText.Trim
-                        If Not __time.Contains("AR") Then
-                            currentSection.timeInput2.loadSetTime(__time)
+                        Dim time As String = cells(3).InnerText.Trim
+                        If Not time.Contains("AR") Then
+                            currentSection.timeInput2.loadSetTime(time)
                             For i As Integer = 0 To 6
                                 If currentSection.dayInput2(i) Then
-                                    currentSection.timePeriod2(i) = currentSection.timePeriod(i).loadAddTime(__time)
+                                    currentSection.timePeriod2(i) = currentSection.timePeriod(i).loadAddTime(time)
                                 End If
                             Next
                         End If
                     End If
 
                     'Building
-                    Dim __building As String = content(4).InnerText.Trim
-                    If Not __building.Contains("AR") Then
-                        currentSection.building = __building
+                    Dim building As String = cells(4).InnerText.Trim
+                    If Not building.Contains("AR") Then
+                        currentSection.building = building
                     End If
 
                     'Room
-                    Dim __room As String = content(5).InnerText.Trim
-                    If Not __room.Contains("AR") Then
-                        currentSection.room = __room
+                    Dim room As String = cells(5).InnerText.Trim
+                    If Not room.Contains("AR") Then
+                        currentSection.room = room
                     End If
 
                     'Teacher
-                    currentSection.teacher = content(6).InnerText.Trim
+                    currentSection.teacher = cells(6).InnerText.Trim
 
                 End If
 
@@ -245,11 +245,11 @@ Public Class MeltariaClass
                         currentSection.credit = eleTable2.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim
                         currentSection.require = ImportSetting.require
 
-                        currentSection.dayMidterm = dayIn(__final_midterm)
-                        currentSection.timeMidterm = timeIn(__final_midterm)
+                        currentSection.dayMidterm = dayIn(textMid)
+                        currentSection.timeMidterm = timeIn(textMid)
 
-                        currentSection.dayFinal = dayIn(__final_final)
-                        currentSection.timeFinal = timeIn(__final_final)
+                        currentSection.dayFinal = dayIn(textEnd)
+                        currentSection.timeFinal = timeIn(textEnd)
 
                     End If
                 Else
@@ -263,11 +263,11 @@ Public Class MeltariaClass
                     currentSection.credit = eleTable2.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim
                     currentSection.require = ImportSetting.require
 
-                    currentSection.dayMidterm = dayIn(__final_midterm)
-                    currentSection.timeMidterm = timeIn(__final_midterm)
+                    currentSection.dayMidterm = dayIn(textMid)
+                    currentSection.timeMidterm = timeIn(textMid)
 
-                    currentSection.dayFinal = dayIn(__final_final)
-                    currentSection.timeFinal = timeIn(__final_final)
+                    currentSection.dayFinal = dayIn(textEnd)
+                    currentSection.timeFinal = timeIn(textEnd)
                 End If
                 eleTr = NextRow(eleTr)
             Loop
@@ -281,9 +281,9 @@ Public Class MeltariaClass
         Dim result As Date = "00:00"
         Try
             If Not dayAndTime.Contains("TDF") Then
-                Dim dayNtime As String() = dayAndTime.Split(" "c)
+                Dim tokens As String() = dayAndTime.Split(" "c)
                 Dim month As String() = {"", "ม.ค.", "ก.พ.", "มี.ค.", "เม.ย.", "พ.ค.", "มิ.ย.", "ก.ค.", "ส.ค.", "ก.ย.", "ต.ค.", "พ.ย.", "ธ.ค."}
-                result = String.Format("{0}/{1}/{2}", dayNtime(0).Trim, Array.IndexOf(month, dayNtime(1).Trim), dayNtime(2).Trim)
+                result = String.Format("{0}/{1}/{2}", tokens(0).Trim, Array.IndexOf(month, tokens(1).Trim), tokens(2).Trim)
             End If
         Catch ex As Exception
             result = "00:00"
@@ -295,8 +295,8 @@ Public Class MeltariaClass
         Dim result As New RangeTime
         Try
             If Not dayAndTime.Contains("TDF") Then
-                Dim time As String = dayAndTime.Split(" "c)(4)
-                Dim times As String() = time.Split("-"c)
+                Dim timeRange As String = dayAndTime.Split(" "c)(4)
+                Dim times As String() = timeRange.Split("-"c)
                 result.setTime(times(0).Trim(), times(1).Trim())
             End If
         Catch ex As Exception

@@ -60,25 +60,25 @@ Public Class RegMeltaria
             RegMeltariaLogin.Show()
         ElseIf String.Compare(e.Url.AbsolutePath, "/cu/reg/logon/logonPage.html", False) = 0 Then
             Try
-                Dim val As String
+                Dim elementName As String
                 Dim cur As Object
 
                 ' Both fields are filled before a second pass looks for the submit button, so the
                 ' click never happens before a field further down the page is set.
                 For Each cur In WebBrowser1.Document.GetElementsByTagName("Input")
 
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "userid", False) = 0) Then
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "userid", False) = 0) Then
                         cur.SetAttribute("Value", username)
                     End If
-                    If (String.Compare(val, "password", False) = 0) Then
+                    If (String.Compare(elementName, "password", False) = 0) Then
                         cur.SetAttribute("Value", password)
                     End If
                 Next
 
                 For Each cur In WebBrowser1.Document.GetElementsByTagName("Input")
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "submitLogon", False) = 0) Then
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "submitLogon", False) = 0) Then
                         cur.InvokeMember("click")
                         ' After the click the handler returns at once, so the line below runs only
                         ' when no submitLogon input exists.
@@ -101,8 +101,8 @@ Public Class RegMeltaria
             Try
                 ' The add-course form is recognised by a canceladd element inside these nested
                 ' frames. A missing frame throws, which hides the button.
-                Dim x As Object = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("course").Frames("course").Frames("courseinfo").Document.GetElementById("canceladd")
-                If Not x Is Nothing Then
+                Dim cancelAdd As Object = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("course").Frames("course").Frames("courseinfo").Document.GetElementById("canceladd")
+                If Not cancelAdd Is Nothing Then
                     SimpleButtonInsert.Visible = True
                 End If
             Catch ex As Exception
@@ -111,8 +111,8 @@ Public Class RegMeltaria
         ElseIf String.Compare(e.Url.AbsolutePath, "/cu/reg/register/maintaincourse/RegisterAdviserStudent.html", False) = 0 Then
             Try
                 ' The change-section page is recognised by a clearplan element.
-                Dim x As Object = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document.GetElementById("clearplan")
-                If Not x Is Nothing Then
+                Dim clearPlan As Object = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document.GetElementById("clearplan")
+                If Not clearPlan Is Nothing Then
                     SimpleButtonInsert2.Visible = True
                 End If
             Catch ex As Exception
@@ -171,14 +171,14 @@ Public Class RegMeltaria
     Private Sub SimpleButtonInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButtonInsert.Click
         Dim listCourse As ArrayList = FormClassSchedule.getCodeAndSection()
         Try
-            Dim element As HtmlDocument = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("course").Frames("course").Frames("courseinfo").Document
+            Dim doc As HtmlDocument = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("course").Frames("course").Frames("courseinfo").Document
             Dim i As Integer = 0
             ' Rows 0 to 12 are always written, and rows past the end of listCourse are cleared to
             ' an empty code, empty bounds and ".". Courses beyond the thirteenth are not entered.
             Do
                 Dim fromInt As Integer = -1
                 Dim toInt As Integer = -1
-                Dim com As String = "."
+                Dim separator As String = "."
                 Dim code As String = ""
                 If i < listCourse.Count Then
                     Dim thisCourse As Object = listCourse.Item(i)
@@ -191,32 +191,32 @@ Public Class RegMeltaria
                     ElseIf thisCourse(1).Count = 2 Then
                         fromInt = thisCourse(1).Item(0)
                         toInt = thisCourse(1).Item(1)
-                        com = ","
+                        separator = ","
                     Else
                         fromInt = thisCourse(1).Item(0)
                         toInt = thisCourse(1).Item(thisCourse(1).Count - 1)
-                        com = "-"
+                        separator = "-"
                     End If
                 End If
 
-                Dim val As String
+                Dim elementName As String
                 Dim cur As Object
-                For Each cur In element.GetElementsByTagName("select")
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "change" & i, False) = 0) Then
-                        cur.SetAttribute("value", com)
+                For Each cur In doc.GetElementsByTagName("select")
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "change" & i, False) = 0) Then
+                        cur.SetAttribute("value", separator)
                         ' onblur is invoked after each value is set so the page's own blur
                         ' handlers run as if the field had been typed.
                         cur.InvokeMember("onblur")
                     End If
                 Next
 
-                For Each cur In element.GetElementsByTagName("input")
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "code" & i, False) = 0) Then
+                For Each cur In doc.GetElementsByTagName("input")
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "code" & i, False) = 0) Then
                         cur.SetAttribute("value", code)
                         cur.InvokeMember("onblur")
-                    ElseIf (String.Compare(val, "from" & i, False) = 0) Then
+                    ElseIf (String.Compare(elementName, "from" & i, False) = 0) Then
                         If fromInt <> -1 Then
                             cur.SetAttribute("value", fromInt)
                             cur.InvokeMember("onblur")
@@ -224,7 +224,7 @@ Public Class RegMeltaria
                             cur.SetAttribute("value", "")
                             cur.InvokeMember("onblur")
                         End If
-                    ElseIf (String.Compare(val, "to" & i, False) = 0) Then
+                    ElseIf (String.Compare(elementName, "to" & i, False) = 0) Then
                         If toInt <> -1 Then
                             cur.SetAttribute("value", toInt)
                             cur.InvokeMember("onblur")
@@ -244,20 +244,20 @@ Public Class RegMeltaria
     Private Sub SimpleButtonInsert2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButtonInsert2.Click
         Dim listCourse As ArrayList = FormClassSchedule.getCodeAndSection()
         Try
-            Dim element As HtmlDocument = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document
+            Dim doc As HtmlDocument = WebBrowser1.Document.Window.Frames("right").Frames("courseinfo").Frames("courseinfo").Document
             Dim oldCourse As ArrayList = New ArrayList()
             Dim newCourse As ArrayList = New ArrayList()
             Dim editCourse As ArrayList = New ArrayList()
 
-            Dim val As String
+            Dim elementName As String
             Dim cur As Object
             Dim thisRow As Object
             Dim allTD As Object
             Dim inputName As String
 
-            For Each cur In element.GetElementsByTagName("form")
-                val = cur.GetAttribute("name").ToString()
-                If (String.Compare(val, "maintainCourseForm", False) = 0) Then
+            For Each cur In doc.GetElementsByTagName("form")
+                elementName = cur.GetAttribute("name").ToString()
+                If (String.Compare(elementName, "maintainCourseForm", False) = 0) Then
                     ' The fourth table of maintainCourseForm lists the current courses. Cell 1 is
                     ' the code, cell 3 the section, and the input in cell 4 carries the row
                     ' suffix. Rows without td cells are skipped.
@@ -276,16 +276,16 @@ Public Class RegMeltaria
 
             'เช็คว่าอันไหนมีใน list bypass/new 
             Dim exist As Boolean
-            Dim iC As Integer
+            Dim oldIndex As Integer
             ' A planned course is matched to a current one by code, and the first match wins. A
             ' course that is not found goes to the new-course rows.
             For Each resultCourse As Object In listCourse
                 exist = False
-                iC = -1
-                For Each oldCoure As Object In oldCourse
-                    If Object.Equals(oldCoure(0), resultCourse(0)) Then
+                oldIndex = -1
+                For Each oldEntry As Object In oldCourse
+                    If Object.Equals(oldEntry(0), resultCourse(0)) Then
                         exist = True
-                        iC = oldCourse.IndexOf(oldCoure)
+                        oldIndex = oldCourse.IndexOf(oldEntry)
                         Exit For
                     End If
                 Next
@@ -294,49 +294,49 @@ Public Class RegMeltaria
                     newCourse.Add(resultCourse)
                 Else
                     'edit ก็คือใส่ bypass
-                    If resultCourse(1).Contains(oldCourse(iC)(1)) Then
-                        resultCourse(1).Remove(oldCourse(iC)(1))
+                    If resultCourse(1).Contains(oldCourse(oldIndex)(1)) Then
+                        resultCourse(1).Remove(oldCourse(oldIndex)(1))
                     End If
                     'ถ้า resultCourse(1) Count > 0 ใส่ bypass
                     If resultCourse(1).Count > 0 Then
                         ' Each entry pairs the course with the row suffix used in the
                         ' changeSection field names.
-                        editCourse.Add(New Object() {resultCourse, oldCourse(iC)(2)})
+                        editCourse.Add(New Object() {resultCourse, oldCourse(oldIndex)(2)})
                     End If
                 End If
             Next
 
             'New for loop สำหรับจัด bypass(editCourse)/new ลง browser
-            For Each list As Object In editCourse
+            For Each editEntry As Object In editCourse
                 Dim fromInt As Integer = -1
                 Dim toInt As Integer = -1
-                Dim com As String = "."
+                Dim separator As String = "."
                 Dim code As String = ""
-                Dim thisCourse As Object = list(0)
+                Dim thisCourse As Object = editEntry(0)
                 code = thisCourse(0)
                 If thisCourse(1).Count = 1 Then
                     fromInt = thisCourse(1).item(0)
                 ElseIf thisCourse(1).Count = 2 Then
                     fromInt = thisCourse(1).Item(0)
                     toInt = thisCourse(1).Item(1)
-                    com = ","
+                    separator = ","
                 Else
                     fromInt = thisCourse(1).Item(0)
                     toInt = thisCourse(1).Item(thisCourse(1).Count - 1)
-                    com = "-"
+                    separator = "-"
                 End If
 
-                For Each cur In element.GetElementsByTagName("select")
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "changeSection" & list(1), False) = 0) Then
-                        cur.SetAttribute("value", com)
+                For Each cur In doc.GetElementsByTagName("select")
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "changeSection" & editEntry(1), False) = 0) Then
+                        cur.SetAttribute("value", separator)
                         cur.InvokeMember("onblur")
                     End If
                 Next
 
-                For Each cur In element.GetElementsByTagName("input")
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "changeSectionFrom" & list(1), False) = 0) Then
+                For Each cur In doc.GetElementsByTagName("input")
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "changeSectionFrom" & editEntry(1), False) = 0) Then
                         If fromInt <> -1 Then
                             cur.SetAttribute("value", fromInt)
                             cur.InvokeMember("onblur")
@@ -344,7 +344,7 @@ Public Class RegMeltaria
                             cur.SetAttribute("value", "")
                             cur.InvokeMember("onblur")
                         End If
-                    ElseIf (String.Compare(val, "changeSectionTo" & list(1), False) = 0) Then
+                    ElseIf (String.Compare(elementName, "changeSectionTo" & editEntry(1), False) = 0) Then
                         If toInt <> -1 Then
                             cur.SetAttribute("value", toInt)
                             cur.InvokeMember("onblur")
@@ -362,7 +362,7 @@ Public Class RegMeltaria
             Do
                 Dim fromInt As Integer = -1
                 Dim toInt As Integer = -1
-                Dim com As String = "."
+                Dim separator As String = "."
                 Dim code As String = ""
                 If i < newCourse.Count Then
                     Dim thisCourse As Object = newCourse.Item(i)
@@ -372,28 +372,28 @@ Public Class RegMeltaria
                     ElseIf thisCourse(1).Count = 2 Then
                         fromInt = thisCourse(1).Item(0)
                         toInt = thisCourse(1).Item(1)
-                        com = ","
+                        separator = ","
                     Else
                         fromInt = thisCourse(1).Item(0)
                         toInt = thisCourse(1).Item(thisCourse(1).Count - 1)
-                        com = "-"
+                        separator = "-"
                     End If
                 End If
 
-                For Each cur In element.GetElementsByTagName("select")
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "nchangeSection" & i, False) = 0) Then
-                        cur.SetAttribute("value", com)
+                For Each cur In doc.GetElementsByTagName("select")
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "nchangeSection" & i, False) = 0) Then
+                        cur.SetAttribute("value", separator)
                         cur.InvokeMember("onblur")
                     End If
                 Next
 
-                For Each cur In element.GetElementsByTagName("input")
-                    val = cur.GetAttribute("name").ToString()
-                    If (String.Compare(val, "new" & i, False) = 0) Then
+                For Each cur In doc.GetElementsByTagName("input")
+                    elementName = cur.GetAttribute("name").ToString()
+                    If (String.Compare(elementName, "new" & i, False) = 0) Then
                         cur.SetAttribute("value", code)
                         cur.InvokeMember("onblur")
-                    ElseIf (String.Compare(val, "nchangeSectionFrom" & i, False) = 0) Then
+                    ElseIf (String.Compare(elementName, "nchangeSectionFrom" & i, False) = 0) Then
                         If fromInt <> -1 Then
                             cur.SetAttribute("value", fromInt)
                             cur.InvokeMember("onblur")
@@ -401,7 +401,7 @@ Public Class RegMeltaria
                             cur.SetAttribute("value", "")
                             cur.InvokeMember("onblur")
                         End If
-                    ElseIf (String.Compare(val, "nchangeSectionTo" & i, False) = 0) Then
+                    ElseIf (String.Compare(elementName, "nchangeSectionTo" & i, False) = 0) Then
                         If toInt <> -1 Then
                             cur.SetAttribute("value", toInt)
                             cur.InvokeMember("onblur")

@@ -36,7 +36,7 @@ Public Class RegMeltariaLogin
 
     Private Sub TextEditPassword_KeyDown(sender As Object, e As KeyEventArgs) Handles TextEditPassword.KeyDown
         ' Key value 13 is Enter.
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
             OK_Click(sender, e)
         End If
     End Sub

@@ -1,14 +1,14 @@
 Public Class SearchRoom
     Private code As String = "210012"
     Private first As Boolean = True
-    Private ownerEA As Object
+    Private ownerForm As Object
 
     Private Sub SearchRoom_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Errors are swallowed so the form still closes when ownerEA is Nothing or lacks
+            ' Errors are swallowed so the form still closes when ownerForm is Nothing or lacks
             ' setButtonRoom.
-            ownerEA.setButtonRoom(False)
-        Catch fd As Exception
+            ownerForm.setButtonRoom(False)
+        Catch ex As Exception
 
         End Try
     End Sub
@@ -16,7 +16,7 @@ Public Class SearchRoom
     Private Sub SearchRoom_Load(sender As Object, e As EventArgs) Handles Me.Load
         WebBrowser1.Navigate("http://www.reg.meltaria.ac.th/servlet/com.dtm.meltaria.cs.servlet.QueryBuilding.QueryRoomListServlet?buildingno=" + code)
         first = True
-        ownerEA.setButtonRoom(True)
+        ownerForm.setButtonRoom(True)
     End Sub
 
     Public Sub toBuilding(code As String)
@@ -25,11 +25,11 @@ Public Class SearchRoom
         WebBrowser1.Navigate("http://www.reg.meltaria.ac.th/servlet/com.dtm.meltaria.cs.servlet.QueryBuilding.QueryRoomListServlet?buildingno=" + code)
     End Sub
 
-    Public Overloads Sub Show(ByRef ownerE As Object, code As String)
+    Public Overloads Sub Show(ByRef owner As Object, code As String)
         ' Set before MyBase.Show so Load navigates to this building, not the default.
         Me.code = code
-        Me.ownerEA = ownerE
-        MyBase.Show(ownerE)
+        Me.ownerForm = owner
+        MyBase.Show(owner)
     End Sub
 
     Private Sub WebBrowser1_DocumentCompleted(sender As Object, e As WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted

@@ -41,9 +41,9 @@ Public Class TableWeb
                 ' The search form lives inside the "cs_search" frame, not the top document.
                 Dim doc As HtmlDocument = WebBrowser1.Document.Window.Frames("cs_search").Document
                 'Hide Windows Alert
-                Dim blah As HtmlElement = WebBrowser1.Document.CreateElement("script")
-                blah.InnerText = "window.alert = function () { }"
-                doc.GetElementsByTagName("head")(0).AppendChild(blah)
+                Dim script As HtmlElement = WebBrowser1.Document.CreateElement("script")
+                script.InnerText = "window.alert = function () { }"
+                doc.GetElementsByTagName("head")(0).AppendChild(script)
 
                 ' Setting a value from code does not raise the page's change handlers, so each
                 ' onChange is invoked by hand. The list index is edu + 1.
@@ -102,12 +102,12 @@ Public Class TableWeb
             If web1Finished Then
                 Dim Table2Element As HtmlElement = WebBrowser2.Document.GetElementById("Table2")
                 If Table2Element IsNot Nothing Then
-                    Dim year2 As String = Table2Element.GetElementsByTagName("tr")(1).InnerText
+                    Dim rowText As String = Table2Element.GetElementsByTagName("tr")(1).InnerText
                     ' The 4 characters before the first '/' in Table2's second row give the year,
                     ' e.g. "2567/1" gives "2567". The page is shown only when this matches the
                     ' requested year; a row with no year before a '/' does not match. Non-numeric
                     ' text throws and triggers a refresh.
-                    If year2.IndexOf("/"c) >= 4 AndAlso String.Equals((CDec(year2.Substring(year2.IndexOf("/"c) - 4, 4))).ToString, year) Then
+                    If rowText.IndexOf("/"c) >= 4 AndAlso String.Equals((CDec(rowText.Substring(rowText.IndexOf("/"c) - 4, 4))).ToString, year) Then
                         Visible = True
                     Else
                         Visible = False
@@ -181,20 +181,20 @@ Public Class TableWeb
             newSection.credit = CInt(Table2Element.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim)
             newSection.require = ImportSetting.require
             Dim Table4Element As HtmlElement = WebBrowser2.Document.GetElementById("Table4")
-            Dim Table4Child As HtmlElementCollection = Table4Element.GetElementsByTagName("font")
-            Dim midtermDay As String = Table4Child(1).InnerText.Trim
-            Dim finalDay As String
+            Dim examFonts As HtmlElementCollection = Table4Element.GetElementsByTagName("font")
+            Dim textMid As String = examFonts(1).InnerText.Trim
+            Dim textEnd As String
             ' With 5 font elements, the final-exam text is split over elements 3 and 4, and they
             ' are joined without a separator.
-            If Table4Child.Count = 5 Then
-                finalDay = Table4Child(3).InnerText.Trim + Table4Child(4).InnerText.Trim
+            If examFonts.Count = 5 Then
+                textEnd = examFonts(3).InnerText.Trim + examFonts(4).InnerText.Trim
             Else
-                finalDay = Table4Child(3).InnerText.Trim
+                textEnd = examFonts(3).InnerText.Trim
             End If
-            newSection.dayMidterm = dayIn(midtermDay)
-            newSection.timeMidterm = timeIn(midtermDay)
-            newSection.dayFinal = dayIn(finalDay)
-            newSection.timeFinal = timeIn(finalDay)
+            newSection.dayMidterm = dayIn(textMid)
+            newSection.timeMidterm = timeIn(textMid)
+            newSection.dayFinal = dayIn(textEnd)
+            newSection.timeFinal = timeIn(textEnd)
 
             Dim Table3Element As HtmlElement = WebBrowser2.Document.GetElementById("Table3")
             ' Rows before index 2 are never read. Parsing starts at the third row of Table3.
@@ -311,10 +311,10 @@ Public Class TableWeb
                     newSection.name = Table2Element.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
                     newSection.credit = CInt(Table2Element.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim)
                     newSection.require = ImportSetting.require
-                    newSection.dayMidterm = dayIn(midtermDay)
-                    newSection.timeMidterm = timeIn(midtermDay)
-                    newSection.dayFinal = dayIn(finalDay)
-                    newSection.timeFinal = timeIn(finalDay)
+                    newSection.dayMidterm = dayIn(textMid)
+                    newSection.timeMidterm = timeIn(textMid)
+                    newSection.dayFinal = dayIn(textEnd)
+                    newSection.timeFinal = timeIn(textEnd)
                 End If
 
                 tr = NextRow(tr)
@@ -327,10 +327,10 @@ Public Class TableWeb
                     newSection.name = Table2Element.GetElementsByTagName("font")(4).InnerText.Trim.Replace("\"c, "/"c)
                     newSection.credit = CInt(Table2Element.NextSibling.GetElementsByTagName("font")(0).InnerText.Trim)
                     newSection.require = ImportSetting.require
-                    newSection.dayMidterm = dayIn(midtermDay)
-                    newSection.timeMidterm = timeIn(midtermDay)
-                    newSection.dayFinal = dayIn(finalDay)
-                    newSection.timeFinal = timeIn(finalDay)
+                    newSection.dayMidterm = dayIn(textMid)
+                    newSection.timeMidterm = timeIn(textMid)
+                    newSection.dayFinal = dayIn(textEnd)
+                    newSection.timeFinal = timeIn(textEnd)
                 End If
             End While
 
@@ -353,12 +353,12 @@ Public Class TableWeb
         Dim dayAns As Date = "00:00"
         Try
             If Not dayAndTime.Contains("TDF") Then
-                Dim day As String() = dayAndTime.Split(New Char() {" "c})
+                Dim tokens As String() = dayAndTime.Split(New Char() {" "c})
                 Dim months As String() = {"", "ม.ค.", "ก.พ.", "มี.ค.", "เม.ย.", "พ.ค.",
                                            "มิ.ย.", "ก.ค.", "ส.ค.", "ก.ย.", "ต.ค.",
                                            "พ.ย.", "ธ.ค."}
                 ' The built string is converted to Date using the current culture.
-                dayAns = String.Format("{0}/{1}/{2}", day(0).Trim, Array.IndexOf(months, day(1).Trim), day(2).Trim)
+                dayAns = String.Format("{0}/{1}/{2}", tokens(0).Trim, Array.IndexOf(months, tokens(1).Trim), tokens(2).Trim)
             End If
         Catch ex As Exception
             Return CDate("00:00")
@@ -373,8 +373,8 @@ Public Class TableWeb
         Dim rangeAns As New RangeTime()
         Try
             If Not dayAndTime.Contains("TDF") Then
-                Dim time As String() = dayAndTime.Split(New Char() {" "c})(4).Split("-"c)
-                rangeAns.setTime(time(0).Trim, time(1).Trim)
+                Dim times As String() = dayAndTime.Split(New Char() {" "c})(4).Split("-"c)
+                rangeAns.setTime(times(0).Trim, times(1).Trim)
             End If
         Catch ex As Exception
             Return New RangeTime()

@@ -29,18 +29,18 @@ Public Class UpdateForm
         Try
             ' DocumentCompleted fires once per frame, so only the document at this path is read.
             If String.Compare(e.Url.AbsolutePath, "/plugins/like.php", False) = 0 Then
-                Dim tmp As String = String.Empty
-                Dim str As String
+                Dim latestVersion As String = String.Empty
+                Dim linkText As String
                 Dim element As HtmlElement = Me.WebBrowser1.Document.GetElementById("bundle_links").GetElementsByTagName("li")(0).GetElementsByTagName("h3")(0).GetElementsByTagName("a")(0)
                 link = element.GetAttribute("href")
-                str = element.InnerText
+                linkText = element.InnerText
                 ' Keeps the text after the last "v", so "Name v1.2.3" gives "1.2.3"; with no "v"
                 ' the whole text is parsed.
-                tmp = str.Substring(str.LastIndexOf("v") + 1).Trim
+                latestVersion = linkText.Substring(linkText.LastIndexOf("v") + 1).Trim
                 MarqueeProgressBarControl1.Dispose()
-                If My.Application.Info.Version.CompareTo(System.Version.Parse(tmp)) < 0 Then
+                If My.Application.Info.Version.CompareTo(System.Version.Parse(latestVersion)) < 0 Then
                     Me.ButtonDownload.Enabled = True
-                    LabelNewVersion.Text = "เวอร์ชั่นล่าสุดคือ    " + tmp
+                    LabelNewVersion.Text = "เวอร์ชั่นล่าสุดคือ    " + latestVersion
                     LabelNewVersion.Visible = True
                     ButtonDownload.Text = "ดาวน์โหลด"
                 Else
