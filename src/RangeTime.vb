@@ -7,10 +7,10 @@
     Implements System.ICloneable
     Public timeFrom As Date
     Public timeTo As Date
-    Public Sub New(ByVal p1 As String, ByVal p2 As String)
+    Public Sub New(ByVal TimeStart As String, ByVal TimeEnd As String)
         Try
-            timeFrom = CDate(p1)
-            timeTo = CDate(p2)
+            timeFrom = CDate(TimeStart)
+            timeTo = CDate(TimeEnd)
         Catch ex As Exception
             Throw New RangeTimeException
         End Try
@@ -45,7 +45,6 @@
 
             't1...
             If CDate(TimeStart) < timeFrom Then
-                'if t1....t2....21:45..... television logic , (im full range time)
                 If CDate(TimeEnd) > timeTo Then
                     timeFrom = CDate(TimeStart)
                     Me.timeTo = CDate(TimeEnd)
@@ -53,31 +52,23 @@
                     ' and an empty 00:00-00:00 range is returned to mean nothing is left over.
                     Return New RangeTime
 
-                    ' 13:45...............14:30---(im)
-                    ' 13:00.........14:00---(im limit)
-                    '13:30---14:00
                 ElseIf timeFrom <= CDate(TimeEnd) And CDate(TimeEnd) <= timeTo Then
-                    'change 
                     timeFrom = CDate(TimeStart)
                     Return New RangeTime
 
-                    ' 14:30.......15:30--- (im in free)
-                    ' 7:00......14:00 (clock)
                     'Return this range time
                 ElseIf CDate(TimeEnd) < timeFrom Then
                     ' The new range ends before this one starts, so this object takes the new
                     ' times and returns its old range to the caller as the remainder.
-                    Dim r1 As Date = Me.timeFrom
+                    Dim oldFrom As Date = Me.timeFrom
                     timeFrom = CDate(TimeStart)
 
-                    Dim r2 As Date = Me.timeTo
+                    Dim oldTo As Date = Me.timeTo
                     timeTo = CDate(TimeEnd)
 
                     ' The Date values are turned into text here, because the only constructor
                     ' taking two values expects strings, and then parsed back with CDate.
-                    Dim result = New RangeTime(r1, r2)
-
-                    Return result
+                    Return New RangeTime(oldFrom, oldTo)
                 End If
 
 
@@ -135,7 +126,6 @@
         Return timeTo.ToString("HH:mm")
     End Function
 
-    'nezavisle od hodin 
     Public Function isOverlap(ByVal range As RangeTime) As Boolean
         ' Zero-length ranges, such as the default 00:00-00:00, never overlap anything.
         If Me.howLongMin = 0 Or range.howLongMin = 0 Then
@@ -146,9 +136,8 @@
     End Function
 
     Public Sub loadSetTime(ByVal loadValue As String)
-        Dim v As String = loadValue
         ' This expects "from-to" text. With no "-" in the input, r(1) throws.
-        Dim r() As String = v.Split(New Char() {"-"c})
+        Dim r() As String = loadValue.Split(New Char() {"-"c})
 
         timeFrom = CDate(r(0).Trim)
         timeTo = CDate(r(1).Trim)
@@ -159,8 +148,7 @@
     ''' split errors are not wrapped in RangeTimeException.
     ''' </summary>
     Public Function loadAddTime(ByVal timeWithS As String) As RangeTime
-        Dim v As String = timeWithS
-        Dim r() As String = v.Split(New Char() {"-"c})
+        Dim r() As String = timeWithS.Split(New Char() {"-"c})
         ' A day with no time yet takes this one as its first period, as AddClass does.
         If Not isValid() Then
             loadSetTime(timeWithS)
@@ -169,31 +157,24 @@
 
 
         If CDate(r(0).Trim) < Me.timeFrom Then
-            'if t1....t2....21:45..... television logic , (im full range time)
             If CDate(r(1).Trim) > Me.timeTo Then
                 Me.timeFrom = CDate(r(0).Trim)
                 Me.timeTo = CDate(r(1).Trim)
                 Return New RangeTime
 
-                ' 13:45...............14:30---(im)
-                ' 13:00.........14:00---(im limit)
-                '13:30---14:00
             ElseIf Me.timeFrom <= CDate(r(1).Trim) And CDate(r(1).Trim) <= Me.timeTo Then
-                'change 
                 Me.timeFrom = CDate(r(0).Trim)
                 Return New RangeTime
 
-                ' 14:30.......15:30--- (im in free)
-                ' 7:00......14:00 (clock)
                 'Return this range time
             ElseIf CDate(r(1).Trim) < Me.timeFrom Then
-                Dim r1 As Date = Me.timeFrom
+                Dim oldFrom As Date = Me.timeFrom
                 Me.timeFrom = CDate(r(0).Trim)
 
-                Dim r2 As Date = Me.timeTo
+                Dim oldTo As Date = Me.timeTo
                 Me.timeTo = CDate(r(1).Trim)
 
-                Return New RangeTime(r1, r2)
+                Return New RangeTime(oldFrom, oldTo)
 
             End If
 

@@ -33,7 +33,7 @@ Public Class TreeViewDoubleClickHack
         isEdit = False
         ' DoubleClickTime is in milliseconds and ticks are 100 ns, so 500 ms becomes 5,000,000
         ' ticks; a press that soon after the last one counts as a double-click.
-        If Now.Ticks - m_FirstMouseDownTime <= SystemInformation.DoubleClickTime * 10000L Then
+        If Now.Ticks - m_FirstMouseDownTime <= SystemInformation.DoubleClickTime * TimeSpan.TicksPerMillisecond Then
             blnDoubleClick = True
         Else
             blnDoubleClick = False
