@@ -1,6 +1,6 @@
 Imports ClassSchedule
 
-''' <summary>Jobs 7, 8 and 12 to 15: plan files, import, exports and print preview.</summary>
+''' <summary>Plan files, import, exports and print preview.</summary>
 <Collection("UI")>
 Public Class FileTests
 

@@ -1,7 +1,7 @@
 Imports ClassSchedule
 Imports DevExpress.XtraScheduler.Services
 
-''' <summary>Jobs 1 to 6, 9 to 11 and 16: one plan, its editing and its three views.</summary>
+''' <summary>One plan, its editing and its three views.</summary>
 <Collection("UI")>
 Public Class PlanTests
 

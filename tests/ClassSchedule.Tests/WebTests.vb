@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports ClassSchedule
 
-''' <summary>Jobs 18 to 24 and 26: the windows that work through the registration site and the other
+''' <summary>The windows that work through the registration site and the other
 ''' sites, reached through the stand-in server and browser engine as the program reaches them.</summary>
 <Collection("UI")>
 Public Class WebTests

@@ -1,6 +1,6 @@
 Imports ClassSchedule
 
-''' <summary>Jobs 17, 25 and 27: the building list, the student ID window and the about box.</summary>
+''' <summary>The building list, the student ID window and the about box.</summary>
 <Collection("UI")>
 Public Class WindowTests
 
