@@ -85,7 +85,7 @@ Public Class DialogLookAt
         MyBase.Show()
     End Sub
 
-    Private Sub DialogImportFromCode_FormClosing(sender As Object, e As Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub DialogLookAt_FormClosing(sender As Object, e As Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Refused while monitoring, because Timer1's pass waits on this form's browser.
         If isLooking Then
             MessageBox.Show(Me, "กรุณากดปุ่มหยุดก่อน", "ผิดพลาด", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -100,7 +100,7 @@ Public Class DialogLookAt
         End If
     End Sub
 
-    Private Sub DialogImportFromCode_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DialogLookAt_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         FormClassSchedule.CheckButtonLookAt.Checked = True
         WebBrowser1.Navigate("http://www.reg.meltaria.ac.th/cu/cs/QueryCourseScheduleNew/index.html")
         loaded = True
@@ -317,7 +317,7 @@ Public Class DialogLookAt
     ''' The width restored the first time results are shown.
     ''' </summary>
     Private widthPrev As Int32 = 750
-    Private Sub DialogImportFromCode_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
+    Private Sub DialogLookAt_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' The browser is docked right and takes all width beyond the minimum needed for the code
         ' column.
         WebBrowser2.Width = Width - MinimumSize.Width

@@ -58,7 +58,7 @@ Public Class ImportSetting
     ''' <summary>
     ''' Wired to CheckedChanged so the editor is disabled again when All is picked.
     ''' </summary>
-    Private Sub RadioButtonCustomSection_Click(sender As Object, e As EventArgs) Handles RadioButtonCustomSection.CheckedChanged
+    Private Sub RadioButtonCustomSection_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonCustomSection.CheckedChanged
         If RadioButtonCustomSection.Checked Then
             TextEditSection.Enabled = True
             TextEditSection.Focus()

@@ -8,7 +8,7 @@ Public Class RegMeltaria
     ''' goes to the logout page. That page's DocumentCompleted closes again, or the user does when
     ''' the page cannot load, and only this second pass takes the Else branch.
     ''' </summary>
-    Private Sub Web_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub RegMeltaria_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If Not isClose AndAlso Not logInFail Then
             WebBrowser1.Navigate("https://www.reg.meltaria.ac.th/cu/reg/welcome/logout/LogOutFrame.jsp")
             e.Cancel = True
@@ -28,7 +28,7 @@ Public Class RegMeltaria
         End If
     End Sub
 
-    Private Sub Web_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub RegMeltaria_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         WebBrowser1.Navigate("https://www.reg.meltaria.ac.th/cu/reg/logon/logonPage.html")
         ' Timer1 ticks every 360000 ms, which is 6 minutes, and reloads the page to keep the
         ' session alive. It is stopped only when the logout page completes.
