@@ -371,15 +371,15 @@ Partial Public Class FormClassSchedule
     End Sub
 
     Private Function maxSec(ByVal i As Integer) As Integer
-        Dim tmp As Integer = 0
+        Dim count As Integer = 0
         For Each sub1 In Me.Semester
             For Each sec1 In sub1.section
                 ' A section with two periods on day i counts twice.
-                If sec1.timePeriod(i).isValid() Then tmp = tmp + 1
-                If sec1.timePeriod2(i).isValid() Then tmp = tmp + 1
+                If sec1.timePeriod(i).isValid() Then count = count + 1
+                If sec1.timePeriod2(i).isValid() Then count = count + 1
             Next
         Next
-        Return tmp
+        Return count
     End Function
 
     Private Function secInDay(ByVal i As Integer) As Object()
