@@ -235,6 +235,7 @@ Namespace DevExpress.XtraEditors
 
         ' Mono's ComboBox drops the selection without SelectedIndexChanged when a key is typed, and raises
         ' nothing when -1 is set again: both raise it here, so the forms see every change of the item.
+        ' Its list cleared, it keeps the text with no item: -1 set then empties the text too.
         Private raisedIndex As Integer = -1, selecting As Boolean
 
         Public Overrides Property SelectedIndex As Integer
@@ -244,7 +245,7 @@ Namespace DevExpress.XtraEditors
             Set(value As Integer)
                 selecting = True
                 Try
-                    If value = -1 AndAlso MyBase.SelectedIndex = -1 Then OnSelectedIndexChanged(EventArgs.Empty) Else MyBase.SelectedIndex = value
+                    If value = -1 AndAlso MyBase.SelectedIndex = -1 Then Text = Nothing : OnSelectedIndexChanged(EventArgs.Empty) Else MyBase.SelectedIndex = value
                 Finally
                     selecting = False
                 End Try

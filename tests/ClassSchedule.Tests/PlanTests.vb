@@ -64,6 +64,18 @@ Public Class PlanTests
                  Assert.Equal("08:00", added.timePeriod(1).getTimeFrom)
                  Assert.Equal("09:30", added.timePeriod(1).getTimeTo)
                  Assert.Equal(New Date(2024, 1, 15), added.dayMidterm)
+                 ' After a section's building was shown, AddClass opened for a subject has none.
+                 f.addClassSection(NewSection("2110102", "ฟิสิกส์", 1, 2, "13:00", "14:00"), f)
+                 Dim shown As String = Nothing
+                 WithDialogs(Sub() Call_(f, "SimpleButtonAddClass_Click", Nothing, EventArgs.Empty),
+                             Sub(d)
+                                 shown = Get_(d, "ComboBoxEditBuildingShortName").Text
+                                 d.Close()
+                             End Sub)
+                 f.TreeViewSubject.SelectedNode = f.TreeViewSubject.SelectedNode.Parent
+                 WithDialogs(Sub() Call_(f, "SimpleButtonAddClass_Click", Nothing, EventArgs.Empty), Sub(d) fill(d, 4))
+                 Assert.Equal("ENG3", shown)
+                 Assert.Equal("", f.getSection("2110101", 4).building)
              End Sub)
     End Sub
 
