@@ -4,9 +4,10 @@
 ' by host and path, CONNECT host:443 is answered 200 and then served over TLS with a certificate made
 ' here for those names. Pages come from Pages.vb, computed from the data file on every request.
 ' Usage: mono StandInServer.exe [port] [data file]   (or STANDIN_PORT, STANDIN_DATA; default 8118 and
-' data.xml beside the program). Before listening it makes (first start only) a self-signed certificate
-' for those names, standin.crt/standin.pfx beside the program (or in STANDIN_CERT_DIR); the start
-' command trusts it for the user with: cert-sync --user standin.crt
+' data.xml beside the program). Before listening it makes a self-signed certificate for those names,
+' standin.crt/standin.pfx beside the program (or in STANDIN_CERT_DIR), when the pfx there is missing or
+' loads without its private key (as Mono does for some keys it writes); the start command trusts it
+' for the user with: cert-sync --user standin.crt
 Imports System.IO
 Imports System.Net
 Imports System.Net.Security
@@ -47,10 +48,10 @@ Module Proxy
         Loop
     End Sub
 
-    ''' <summary>Loads the server certificate, making a self-signed one for Hosts on first use.</summary>
+    ''' <summary>Loads the server certificate, making a self-signed one for Hosts again while the pfx is missing or loads without its private key.</summary>
     Private Function LoadCert(dir As String) As X509Certificate2
         Dim pfx As String = Path.Combine(dir, "standin.pfx")
-        If Not File.Exists(pfx) Then
+        Do While Not File.Exists(pfx) OrElse Not New X509Certificate2(pfx, "standin").HasPrivateKey
             Dim key As New RSACryptoServiceProvider(2048)
             Dim b As New Mono.Security.X509.X509CertificateBuilder(3)
             Dim serial As Byte() = Guid.NewGuid().ToByteArray()
@@ -72,7 +73,7 @@ Module Proxy
             File.WriteAllBytes(pfx, p12.GetBytes())
             File.WriteAllText(Path.Combine(dir, "standin.crt"), "-----BEGIN CERTIFICATE-----" & vbLf &
                 Convert.ToBase64String(der, Base64FormattingOptions.InsertLineBreaks) & vbLf & "-----END CERTIFICATE-----" & vbLf)
-        End If
+        Loop
         Return New X509Certificate2(pfx, "standin")
     End Function
 
